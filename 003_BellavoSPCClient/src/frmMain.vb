@@ -386,7 +386,7 @@ Public Class frmMain
 
         Catch ex As Exception
             'Errore di tipo generico/connessione
-            LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+            LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
 
         Finally
             'Riabilito il timer se l'utente non ha premuto il tasto arresta.
@@ -423,7 +423,7 @@ Public Class frmMain
                 If authConnectionRes = 0 Then
                     'Autenticazione fallita
                     ReportGenerale.AddMessage(Report.TipoMessaggio.Errore, My.Resources.Messaggi.msgAuthenticationFailed, errDesc)
-                    LogsManager.AddMessage(LogMessageType.Err, My.Resources.Messaggi.msgAuthenticationFailed)
+                    LogsManager.AddMessage(LogMessageType.lmtERROR, My.Resources.Messaggi.msgAuthenticationFailed)
                     If GlobalSettings.Values.Notify.AlertOnErrors Then
                         m_Notifier = New Notifier(NotifyPopupType.Errore)
                         m_Notifier.ShowNotifierOnThread("", My.Resources.Messaggi.msgAuthenticationFailed)
@@ -431,7 +431,7 @@ Public Class frmMain
                 Else
                     'Errore generico
                     ReportGenerale.AddMessage(Report.TipoMessaggio.Errore, My.Resources.Messaggi.msgAuthenticationGenericError, errDesc)
-                    LogsManager.AddMessage(LogMessageType.Err, errDesc)
+                    LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
                     If GlobalSettings.Values.Notify.AlertOnErrors Then
                         m_Notifier = New Notifier(NotifyPopupType.Errore)
                         m_Notifier.ShowNotifierOnThread("", My.Resources.Messaggi.msgAuthenticationGenericError)
@@ -446,7 +446,7 @@ Public Class frmMain
             ' These message boxes are modal, so the timer cycle stays blocked until the user
             ' closes both.
             MessageBox.Show(ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+            LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
             ReportGenerale.AddMessage(Report.TipoMessaggio.Errore, My.Resources.Messaggi.msgAuthenticationGenericError, ex.ToString)
             ' stopTimer changes toolbar and menu state, so it is sent to the form's thread. Invoke
             ' waits for it to finish, so m_UserStopTimer is already True when the Finally of
@@ -526,7 +526,7 @@ Public Class frmMain
                         tmpErr = "Errore nell'invio del file '" & IO.Path.GetFileName(filePath) & "'"
                         tmpDesc = ex.Message
                         ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
-                        LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+                        LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
                             m_Notifier.ShowNotifierOnThread("", tmpErr)
@@ -538,7 +538,7 @@ Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+            LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
 
         Finally
             If Not ws Is Nothing Then ws.Dispose()
@@ -589,7 +589,7 @@ Public Class frmMain
                             tmpMessage = My.Resources.Messaggi.msgCheckOrderStatusError
                             tmpDesc = errDesc
                             ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
-                            LogsManager.AddMessage(LogMessageType.Err, errDesc)
+                            LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
                             If GlobalSettings.Values.Notify.AlertOnErrors Then
                                 m_Notifier = New Notifier(NotifyPopupType.Errore)
                                 m_Notifier.ShowNotifierOnThread("", tmpMessage)
@@ -615,7 +615,7 @@ Public Class frmMain
                         tmpMessage = My.Resources.Messaggi.msgCheckOrderStatusError
                         tmpDesc = ex.Message
                         ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
-                        LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+                        LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
                             m_Notifier.ShowNotifierOnThread("", tmpMessage)
@@ -627,7 +627,7 @@ Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+            LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
 
         Finally
             If Not ws Is Nothing Then ws.Dispose()
@@ -684,7 +684,7 @@ Public Class frmMain
                             tmpErr = "Errore durante la verifica del file '" & IO.Path.GetFileName(filePath) & "'"
                             tmpMessage = My.Resources.Messaggi.msgCheckOrderLoadError
                             tmpDesc = errDescArr(0)
-                            LogsManager.AddMessage(LogMessageType.Err, errDescArr(0))
+                            LogsManager.AddMessage(LogMessageType.lmtERROR, errDescArr(0))
                             ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
                             If GlobalSettings.Values.Notify.AlertOnErrors Then
                                 m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -751,7 +751,7 @@ Public Class frmMain
                         tmpMessage = My.Resources.Messaggi.msgCheckOrderLoadError
                         tmpDesc = ex.Message
                         ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
-                        LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+                        LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
                             m_Notifier.ShowNotifierOnThread("", tmpMessage)
@@ -763,7 +763,7 @@ Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+            LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
 
         Finally
             If Not ws Is Nothing Then ws.Dispose()
@@ -805,7 +805,7 @@ Public Class frmMain
                 tmpErrTit = My.Resources.Messaggi.msgCheckFilesToDownloadError
                 tmpMessDesc = My.Resources.Messaggi.msgCheckFilesToDownloadError
                 tmpErrMess = errDesc
-                LogsManager.AddMessage(LogMessageType.Err, errDesc)
+                LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
                 ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
                 If GlobalSettings.Values.Notify.AlertOnErrors Then
                     m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -832,7 +832,7 @@ Public Class frmMain
                         tmpErrTit = "Errore del server durante il download dell'ordine n° Bellavo '" & listOrderNo(i) & "' e numero cliente " & errList(i)
                         tmpMessDesc = My.Resources.Messaggi.msgOrderDownloadError
                         tmpErrMess = errDesc
-                        LogsManager.AddMessage(LogMessageType.Err, errDesc)
+                        LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
                         ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess, listOrderNo(i))
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -862,7 +862,7 @@ Public Class frmMain
                                 tmpErrTit = "Errore durante la modifica dello stato dell'ordine n° " & errList(i)
                                 tmpMessDesc = My.Resources.Messaggi.msgEditOrderStatusError
                                 tmpErrMess = errDesc
-                                LogsManager.AddMessage(LogMessageType.Err, errDesc)
+                                LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
                                 ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess, listOrderNo(i))
                                 If GlobalSettings.Values.Notify.AlertOnErrors Then
                                     m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -877,7 +877,7 @@ Public Class frmMain
                     tmpMessDesc = My.Resources.Messaggi.msgOrderDownloadError
                     tmpErrMess = ex.Message
                     ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
-                    LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+                    LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                     If GlobalSettings.Values.Notify.AlertOnErrors Then
                         m_Notifier = New Notifier(NotifyPopupType.Errore)
                         m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
@@ -887,7 +887,7 @@ Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+            LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
 
         Finally
             If Not ws Is Nothing Then ws.Dispose()
@@ -925,7 +925,7 @@ Public Class frmMain
                 tmpErrTit = My.Resources.Messaggi.msgCheckFilesToDownloadError
                 tmpMessDesc = My.Resources.Messaggi.msgCheckFilesToDownloadError
                 tmpErrMess = errDesc
-                LogsManager.AddMessage(LogMessageType.Err, errDesc)
+                LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
                 ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
                 If GlobalSettings.Values.Notify.AlertOnErrors Then
                     m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -951,7 +951,7 @@ Public Class frmMain
                         tmpErrTit = "Errore del server durante il download del DDT con n° " & System.IO.Path.GetFileNameWithoutExtension(ddtId).Split("_")(1)
                         tmpMessDesc = My.Resources.Messaggi.msgDDTDownloadError
                         tmpErrMess = errDesc
-                        LogsManager.AddMessage(LogMessageType.Err, errDesc)
+                        LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
                         ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -981,7 +981,7 @@ Public Class frmMain
                                 tmpErrTit = "Errore durante la modifica dello stato del DDT n° " & System.IO.Path.GetFileNameWithoutExtension(ddtId).Split("_")(1)
                                 tmpMessDesc = My.Resources.Messaggi.msgEditDDTStatusError
                                 tmpErrMess = errDesc
-                                LogsManager.AddMessage(LogMessageType.Err, errDesc)
+                                LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
                                 ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
                                 If GlobalSettings.Values.Notify.AlertOnErrors Then
                                     m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -996,7 +996,7 @@ Public Class frmMain
                     tmpMessDesc = My.Resources.Messaggi.msgDDTDownloadError
                     tmpErrMess = ex.Message
                     ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
-                    LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+                    LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                     If GlobalSettings.Values.Notify.AlertOnErrors Then
                         m_Notifier = New Notifier(NotifyPopupType.Errore)
                         m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
@@ -1006,7 +1006,7 @@ Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+            LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
 
         Finally
             If Not ws Is Nothing Then ws.Dispose()
@@ -1135,10 +1135,6 @@ Public Class frmMain
                         Else
                             itemLst.SubItems.Add("")
                         End If
-                    Else
-                        ' A blank subitem is still added, so the title always sits in the fifth
-                        ' subitem.
-                        itemLst.SubItems.Add("")
                     End If
 
                     itemLst.SubItems.Add(rowRep("Titolo"))
@@ -1163,7 +1159,7 @@ Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+            LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
 
         Finally
             'Rilascio lista e cursore
@@ -1204,7 +1200,7 @@ Public Class frmMain
                     upd.DownloadUpdateFile()
                 Catch ex As Exception
                     'fallisce, provo lo stesso ad aggiornare
-                    LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+                    LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                 End Try
 
                 ' In msgUpdateConfirm, "|" marks where line breaks go.
@@ -1219,7 +1215,7 @@ Public Class frmMain
 
         Catch ex As Exception
             If Not LogsManager Is Nothing Then
-                LogsManager.AddMessage(LogMessageType.Err, ex.ToString)
+                LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
             End If
             MessageBox.Show(ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
 

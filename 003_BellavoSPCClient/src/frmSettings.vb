@@ -296,7 +296,7 @@ Public Class frmSettings
         Catch Ex As Exception
             ' Any exception while copying or saving is shown in full and logged, not rethrown.
             MessageBox.Show(Ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Common.LogsManager.AddMessage(LogMessageType.Error, Ex.ToString)
+            Common.LogsManager.AddMessage(LogMessageType.lmtERROR, Ex.ToString)
         End Try
     End Function
 

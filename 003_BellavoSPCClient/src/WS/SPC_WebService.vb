@@ -454,4 +454,307 @@ Namespace WS
         End Function
     End Class
     
+    ''' <summary>
+    ''' Keeps the results array of a finished async call. Index 0 holds the return value and the
+    ''' ByRef values follow in declaration order, as the synchronous methods read them.
+    ''' </summary>
+    Public MustInherit Class SPC_WebServiceCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        ''' <summary>
+        ''' Throws the call's error, or InvalidOperationException when it was cancelled.
+        ''' </summary>
+        Protected Function GetResult(ByVal index As Integer) As Object
+            Me.RaiseExceptionIfNecessary()
+            Return Me.results(index)
+        End Function
+    End Class
+    
+    Public Delegate Sub AthenticateCompletedEventHandler(ByVal sender As Object, ByVal e As AthenticateCompletedEventArgs)
+    
+    Public Class AthenticateCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessage() As String
+            Get
+                Return CType(Me.GetResult(1),String)
+            End Get
+        End Property
+    End Class
+    
+    Public Delegate Sub Ordine_UploadCompletedEventHandler(ByVal sender As Object, ByVal e As Ordine_UploadCompletedEventArgs)
+    
+    Public Class Ordine_UploadCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessage() As String
+            Get
+                Return CType(Me.GetResult(1),String)
+            End Get
+        End Property
+    End Class
+    
+    Public Delegate Sub Ordine_CheckProcessedCompletedEventHandler(ByVal sender As Object, ByVal e As Ordine_CheckProcessedCompletedEventArgs)
+    
+    Public Class Ordine_CheckProcessedCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property status() As Integer
+            Get
+                Return CType(Me.GetResult(1),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessage() As String
+            Get
+                Return CType(Me.GetResult(2),String)
+            End Get
+        End Property
+    End Class
+    
+    Public Delegate Sub Ordine_CheckLoadedCompletedEventHandler(ByVal sender As Object, ByVal e As Ordine_CheckLoadedCompletedEventArgs)
+    
+    Public Class Ordine_CheckLoadedCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property globalStatus() As Integer
+            Get
+                Return CType(Me.GetResult(1),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property numOrdiniSAP() As String()
+            Get
+                Return CType(Me.GetResult(2),String())
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessages() As String()
+            Get
+                Return CType(Me.GetResult(3),String())
+            End Get
+        End Property
+    End Class
+    
+    Public Delegate Sub Ordini_DownloadListCompletedEventHandler(ByVal sender As Object, ByVal e As Ordini_DownloadListCompletedEventArgs)
+    
+    Public Class Ordini_DownloadListCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property numOrdini() As String()
+            Get
+                Return CType(Me.GetResult(1),String())
+            End Get
+        End Property
+        
+        Public ReadOnly Property tokenOrdini() As String()
+            Get
+                Return CType(Me.GetResult(2),String())
+            End Get
+        End Property
+        
+        Public ReadOnly Property numOrdiniSap() As String()
+            Get
+                Return CType(Me.GetResult(3),String())
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessage() As String
+            Get
+                Return CType(Me.GetResult(4),String)
+            End Get
+        End Property
+    End Class
+    
+    Public Delegate Sub Ordine_DownloadCompletedEventHandler(ByVal sender As Object, ByVal e As Ordine_DownloadCompletedEventArgs)
+    
+    Public Class Ordine_DownloadCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property content() As Byte()
+            Get
+                Return CType(Me.GetResult(1),Byte())
+            End Get
+        End Property
+        
+        Public ReadOnly Property fileName() As String
+            Get
+                Return CType(Me.GetResult(2),String)
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessage() As String
+            Get
+                Return CType(Me.GetResult(3),String)
+            End Get
+        End Property
+    End Class
+    
+    Public Delegate Sub Ordine_SetDownloadedCompletedEventHandler(ByVal sender As Object, ByVal e As Ordine_SetDownloadedCompletedEventArgs)
+    
+    Public Class Ordine_SetDownloadedCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessage() As String
+            Get
+                Return CType(Me.GetResult(1),String)
+            End Get
+        End Property
+    End Class
+    
+    Public Delegate Sub DDT_DownloadListCompletedEventHandler(ByVal sender As Object, ByVal e As DDT_DownloadListCompletedEventArgs)
+    
+    Public Class DDT_DownloadListCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property files() As String()
+            Get
+                Return CType(Me.GetResult(1),String())
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessage() As String
+            Get
+                Return CType(Me.GetResult(2),String)
+            End Get
+        End Property
+    End Class
+    
+    Public Delegate Sub DDT_DownloadCompletedEventHandler(ByVal sender As Object, ByVal e As DDT_DownloadCompletedEventArgs)
+    
+    Public Class DDT_DownloadCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property content() As Byte()
+            Get
+                Return CType(Me.GetResult(1),Byte())
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessage() As String
+            Get
+                Return CType(Me.GetResult(2),String)
+            End Get
+        End Property
+    End Class
+    
+    Public Delegate Sub DDT_SetDownloadedCompletedEventHandler(ByVal sender As Object, ByVal e As DDT_SetDownloadedCompletedEventArgs)
+    
+    Public Class DDT_SetDownloadedCompletedEventArgs
+        Inherits SPC_WebServiceCompletedEventArgs
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(results, exception, cancelled, userState)
+        End Sub
+        
+        Public ReadOnly Property Result() As Integer
+            Get
+                Return CType(Me.GetResult(0),Integer)
+            End Get
+        End Property
+        
+        Public ReadOnly Property errorMessage() As String
+            Get
+                Return CType(Me.GetResult(1),String)
+            End Get
+        End Property
+    End Class
+    
 End Namespace
