@@ -153,7 +153,7 @@ Public Class TxtLogManager
 
             'Let's create an array of FileInfo objects of type *.log, *.xlog
             'We use the current log file format
-            files = dirInfo.GetFiles(applicationName.ToLower & "_" & "????-??-??" & LogFileExtension)
+            files = dirInfo.GetFiles(applicationName & "_" & "????-??-??" & LogFileExtension)
 
             'Let's make sure there are files to count
             If files.Length > 0 Then

@@ -1,0 +1,119 @@
+' The client's state is shared (GlobalSettings, Common), so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Friend Module TestFolders
+
+    Public Function NewFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "spc-tests", Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    ''' <summary>
+    ''' A free port on the loopback address for the portal stand-in.
+    ''' </summary>
+    Public Function FreePort() As Integer
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+        Return port
+    End Function
+
+    ''' <summary>
+    ''' Writes settings.config beside the program as frmSettings saves it, for a customer C001
+    ''' whose documents live under pathFolders, and runs the program's start on it.
+    ''' </summary>
+    Public Sub StartClient(ByVal pathFolders As String, ByVal password As String, ByVal serviceUrl As String)
+        Dim settingsFile As String = Path.Combine(Windows.Forms.Application.StartupPath, Common.SETTINGS_FILE_NAME)
+        With GlobalSettings.Values
+            .Generali.CodiceAzienda = "C001"
+            .Generali.Password = New Rijndael().EncryptString(password)
+            .Generali.PathFolders = pathFolders
+            .Generali.CreateFolders = True
+            .Generali.IntervalloVerifica = 3600
+            .ServerConnection.URLWebservice = serviceUrl
+            .Notify = New GlobalSettings.NotifyStruct
+        End With
+        GlobalSettings.SaveXML(settingsFile)
+        Try
+            Bellavo.SPC.Client.My.MyApplication.InitializeClient()
+        Finally
+            File.Delete(settingsFile)
+        End Try
+    End Sub
+
+End Module
+
+''' <summary>
+''' frmMain's data-check cycle against the portal stand-in on a loopback port. The stand-in's data
+''' folder knows customer C001 with password "segreta".
+''' </summary>
+Public Class CycleHarness
+    Implements IDisposable
+
+    Public ReadOnly DocsFolder As String = TestFolders.NewFolder() & Path.DirectorySeparatorChar
+    Public ReadOnly DataFolder As String = TestFolders.NewFolder()
+    Private ReadOnly m_Server As PortalServer
+    Private ReadOnly m_Form As frmMain
+
+    Public Sub New(Optional ByVal password As String = "segreta")
+        File.WriteAllText(Path.Combine(DataFolder, "clienti.txt"), "C001;segreta" & vbLf)
+        Dim port As Integer = TestFolders.FreePort()
+        m_Server = New PortalServer(port, DataFolder)
+        Dim serving As New Threading.Thread(AddressOf m_Server.Serve)
+        serving.IsBackground = True
+        serving.Start()
+
+        TestFolders.StartClient(DocsFolder, password, "http://127.0.0.1:" & port & "/spcwebservice/spc_webservice.asmx")
+        Common.ReportGenerale.Clear()
+        Common.ReportOrdiniInviati.Clear()
+        Common.ReportOrdiniScaricati.Clear()
+        Common.ReportDDTScaricati.Clear()
+        m_Form = New frmMain
+        CallForm("startOperations")
+    End Sub
+
+    ''' <summary>
+    ''' Turns the services of the cycle on or off, as the settings' AttivazioneServizi does.
+    ''' </summary>
+    Public Sub SetServices(ByVal sendOrders As Boolean, ByVal downloadOrders As Boolean, ByVal downloadDDT As Boolean)
+        GlobalSettings.Values.AttivazioneServizi.SendOrdersService = sendOrders
+        GlobalSettings.Values.AttivazioneServizi.DownloadOrdersService = downloadOrders
+        GlobalSettings.Values.AttivazioneServizi.DownloadDDTService = downloadDDT
+    End Sub
+
+    ''' <summary>
+    ''' One tick of the check-data timer.
+    ''' </summary>
+    Public Sub RunCycle()
+        CallForm("CheckDataTimerEvent", Nothing, Nothing)
+    End Sub
+
+    Public Function ServerFile(ByVal ParamArray parts() As String) As String
+        Return Path.Combine(DataFolder, Path.Combine(parts))
+    End Function
+
+    ''' <summary>
+    ''' Writes a file into the stand-in's data folder.
+    ''' </summary>
+    Public Sub PutServerFile(ByVal content As String, ByVal ParamArray parts() As String)
+        Directory.CreateDirectory(Path.GetDirectoryName(ServerFile(parts)))
+        File.WriteAllText(ServerFile(parts), content)
+    End Sub
+
+    Public Shared Function Titles(ByVal report As Report) As String()
+        Return report.Table.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Titolo"))).ToArray
+    End Function
+
+    Private Sub CallForm(ByVal method As String, ByVal ParamArray args() As Object)
+        GetType(frmMain).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m_Form, args)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CType(GetType(frmMain).GetField("m_CheckDataTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m_Form), IDisposable).Dispose()
+        m_Form.Dispose()
+        m_Server.Stop()
+    End Sub
+
+End Class
