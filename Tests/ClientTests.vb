@@ -1,40 +1,8 @@
 ''' <summary>
-''' The client's parts that the jobs rest on: the start, reports, zip, downloaded file names, the
-''' alert popup and the updater.
+''' The client's parts that the jobs rest on: reports, zip, downloaded file names and the alert
+''' popup.
 ''' </summary>
 Public Class ClientTests
-
-    <Fact>
-    Public Sub StartupSetsTheFoldersUnderPathFoldersAndCreatesThem()
-        Dim root As String = TestFolders.NewFolder() & Path.DirectorySeparatorChar
-        Common.FatalError = False
-
-        TestFolders.StartClient(root, "segreta", "http://127.0.0.1:1/spcwebservice/spc_webservice.asmx")
-
-        Assert.False(Common.FatalError)
-        Assert.Equal(root & "Ordini\Out\", Common.CartelleOrdini.Out)
-        Assert.Equal(root & "DDT\Ingresso\", Common.CartelleDDT.Ingresso)
-        For Each folder As String In New String() {"Ingresso", "Out", "Caricati", "Inviati", "Errati", "Parziali", "Processati"}
-            Assert.True(Directory.Exists(Path.Combine(root, "Ordini", folder)), folder)
-        Next
-        Assert.True(Directory.Exists(Path.Combine(root, "Trascodifica", "Out")))
-        Assert.True(Directory.Exists(Path.Combine(Windows.Forms.Application.StartupPath, "report")))
-    End Sub
-
-    <Fact>
-    Public Sub StartupWithoutSettingsSetsFatalErrorWithTheReasonInTheGeneraleReport()
-        File.Delete(Path.Combine(Windows.Forms.Application.StartupPath, Common.SETTINGS_FILE_NAME))
-        Common.ReportGenerale.Clear()
-        Common.FatalError = False
-
-        Bellavo.SPC.Client.My.MyApplication.InitializeClient()
-
-        Assert.True(Common.FatalError)
-        Dim row As DataRow = Assert.Single(Common.ReportGenerale.Table.Rows.Cast(Of DataRow)())
-        Assert.Equal(Report.TipoMessaggio.Errore, CType(row("Tipo"), Report.TipoMessaggio))
-        Assert.Contains(Common.SETTINGS_FILE_NAME, CStr(row("Descrizione")))
-        Common.FatalError = False
-    End Sub
 
     <Fact>
     Public Sub ReportSavesLoadsRemovesARowAndClears()
@@ -81,7 +49,7 @@ Public Class ClientTests
     <Fact>
     Public Sub ShowNotifierOnThreadShowsThePopupAndReturnsOnceItHasClosed()
         Dim notifier As New Notifier(Common.NotifyPopupType.Errore)
-        Dim popup As Windows.Forms.Form = CType(GetType(Notifier).GetField("_popup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(notifier), Windows.Forms.Form)
+        Dim popup As Form = CType(GetType(Notifier).GetField("_popup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(notifier), Form)
         Dim wasVisible As Boolean
         Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
         AddHandler popup.Shown, Sub() wasVisible = popup.Visible
@@ -93,41 +61,6 @@ Public Class ClientTests
         Assert.True(wasVisible)
         Assert.True(watch.ElapsedMilliseconds >= 3900)
         Assert.True(popup.IsDisposed)
-    End Sub
-
-    ''' <summary>
-    ''' The update file lists one file: it is written beside the program only when the update's
-    ''' version is newer than the program's.
-    ''' </summary>
-    <Theory>
-    <InlineData("999.0", True)>
-    <InlineData("0.1", False)>
-    Public Sub UpdaterWritesTheListedFilesOnlyForANewerVersion(ByVal version As String, ByVal updated As Boolean)
-        Dim data As String = TestFolders.NewFolder()
-        Directory.CreateDirectory(Path.Combine(data, "spcautoupdate"))
-        File.WriteAllText(Path.Combine(data, "spcautoupdate", "update.txt"), version & vbLf & "spc-update-probe.txt" & vbLf)
-        File.WriteAllText(Path.Combine(data, "spcautoupdate", "spc-update-probe.txt"), "nuova versione")
-        Dim target As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "spc-update-probe.txt")
-        File.Delete(target)
-        Dim port As Integer = TestFolders.FreePort()
-        Dim server As New PortalServer(port, data)
-        Dim serving As New Threading.Thread(AddressOf server.Serve)
-        serving.IsBackground = True
-        serving.Start()
-
-        Try
-            Using upd As New Updater
-                upd.RemotePath = "http://127.0.0.1:" & port & "/spcautoupdate/"
-                upd.UpdateFileName = "update.txt"
-                upd.DownloadUpdateFile()
-
-                Assert.Equal(updated, upd.UpdateFiles(False))
-                Assert.Equal(updated, File.Exists(target))
-            End Using
-        Finally
-            server.Stop()
-            File.Delete(target)
-        End Try
     End Sub
 
 End Class

@@ -10,14 +10,19 @@ Friend Module TestFolders
     End Function
 
     ''' <summary>
-    ''' A free port on the loopback address for the portal stand-in.
+    ''' Starts the portal stand-in on a free loopback port; url is its address.
     ''' </summary>
-    Public Function FreePort() As Integer
+    Public Function StartPortal(ByVal dataFolder As String, ByRef url As String) As PortalServer
         Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
         probe.Stop()
-        Return port
+        Dim server As New PortalServer(port, dataFolder)
+        Dim serving As New Threading.Thread(AddressOf server.Serve)
+        serving.IsBackground = True
+        serving.Start()
+        url = "http://127.0.0.1:" & port & "/"
+        Return server
     End Function
 
     ''' <summary>
@@ -25,13 +30,15 @@ Friend Module TestFolders
     ''' whose documents live under pathFolders, and runs the program's start on it.
     ''' </summary>
     Public Sub StartClient(ByVal pathFolders As String, ByVal password As String, ByVal serviceUrl As String)
-        Dim settingsFile As String = Path.Combine(Windows.Forms.Application.StartupPath, Common.SETTINGS_FILE_NAME)
+        Dim settingsFile As String = Path.Combine(Application.StartupPath, Common.SETTINGS_FILE_NAME)
         With GlobalSettings.Values
             .Generali.CodiceAzienda = "C001"
             .Generali.Password = New Rijndael().EncryptString(password)
             .Generali.PathFolders = pathFolders
             .Generali.CreateFolders = True
             .Generali.IntervalloVerifica = 3600
+            .Generali.CheckDataOnStartup = False
+            .Generali.HideOnTraybar = False
             .ServerConnection.URLWebservice = serviceUrl
             .Notify = New GlobalSettings.NotifyStruct
         End With
@@ -59,13 +66,10 @@ Public Class CycleHarness
 
     Public Sub New(Optional ByVal password As String = "segreta")
         File.WriteAllText(Path.Combine(DataFolder, "clienti.txt"), "C001;segreta" & vbLf)
-        Dim port As Integer = TestFolders.FreePort()
-        m_Server = New PortalServer(port, DataFolder)
-        Dim serving As New Threading.Thread(AddressOf m_Server.Serve)
-        serving.IsBackground = True
-        serving.Start()
+        Dim url As String = Nothing
+        m_Server = TestFolders.StartPortal(DataFolder, url)
 
-        TestFolders.StartClient(DocsFolder, password, "http://127.0.0.1:" & port & "/spcwebservice/spc_webservice.asmx")
+        TestFolders.StartClient(DocsFolder, password, url & "spcwebservice/spc_webservice.asmx")
         Common.ReportGenerale.Clear()
         Common.ReportOrdiniInviati.Clear()
         Common.ReportOrdiniScaricati.Clear()
@@ -114,6 +118,44 @@ Public Class CycleHarness
         CType(GetType(frmMain).GetField("m_CheckDataTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m_Form), IDisposable).Dispose()
         m_Form.Dispose()
         m_Server.Stop()
+    End Sub
+
+End Class
+
+''' <summary>
+''' Answers the dialogs (message boxes, modal forms) that the code shows on this thread, as a user
+''' would, and keeps them in Shown.
+''' </summary>
+Public Class DialogAnswerer
+    Implements IDisposable
+
+    Public ReadOnly Shown As New List(Of Form)
+    Private ReadOnly m_Answer As DialogResult
+    Private ReadOnly m_Use As Action(Of Form)
+    Private WithEvents m_Timer As New Windows.Forms.Timer
+
+    ''' <summary>
+    ''' use, when given, works each dialog before it is answered.
+    ''' </summary>
+    Public Sub New(ByVal answer As DialogResult, Optional ByVal use As Action(Of Form) = Nothing)
+        m_Answer = answer
+        m_Use = use
+        m_Timer.Interval = 100
+        m_Timer.Start()
+    End Sub
+
+    Private Sub m_Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
+        For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToArray
+            If dialog.Modal AndAlso Not Shown.Contains(dialog) Then
+                Shown.Add(dialog)
+                If m_Use IsNot Nothing Then m_Use(dialog)
+                dialog.DialogResult = m_Answer
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Timer.Dispose()
     End Sub
 
 End Class

@@ -1,0 +1,279 @@
+''' <summary>
+''' The windows as a user works them, after the program's start: main window, settings, start and
+''' stop, reports, message detail, updates, about, tray and exit. DialogAnswerer answers the
+''' dialogs they show.
+''' </summary>
+Public Class UiTests
+
+    Private Shared ReadOnly SettingsFile As String = Path.Combine(Application.StartupPath, Common.SETTINGS_FILE_NAME)
+    Private Const NO_SERVICE As String = "http://127.0.0.1:1/spcwebservice/spc_webservice.asmx"
+
+    Private Shared Function OpenMain() As frmMain
+        Dim main As New frmMain
+        main.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' The text under the Messaggio column.
+    ''' </summary>
+    Private Shared Function Messages(ByVal main As frmMain) As String()
+        Dim column As Integer = main.lswMessages.Columns.IndexOf(main.ColumnHeader4)
+        Return main.lswMessages.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(column).Text).ToArray
+    End Function
+
+    ''' <summary>
+    ''' Runs an event handler of frmMain that a test can't raise by itself here.
+    ''' </summary>
+    Private Shared Sub CallHandler(ByVal main As frmMain, ByVal handler As String)
+        GetType(frmMain).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, New Object() {Nothing, Nothing})
+    End Sub
+
+    Private Shared Function CheckTimer(ByVal main As frmMain) As Timers.Timer
+        Return CType(GetType(frmMain).GetField("m_CheckDataTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main), Timers.Timer)
+    End Function
+
+    <Fact>
+    Public Sub StartOpensTheMainWindowWithTheCompanyCodeAndTheFoldersUnderPathFolders()
+        Dim root As String = TestFolders.NewFolder() & Path.DirectorySeparatorChar
+        Common.FatalError = False
+
+        TestFolders.StartClient(root, "segreta", NO_SERVICE)
+
+        Using main As frmMain = OpenMain()
+            Assert.EndsWith("Codice Azienda: C001", main.Text)
+            Assert.True(main.tsbStart.Enabled)
+        End Using
+        Assert.False(Common.FatalError)
+        Assert.Equal(root & "Ordini\Out\", Common.CartelleOrdini.Out)
+        For Each folder As String In New String() {"Ordini\Ingresso", "Ordini\Out", "Ordini\Caricati", "Ordini\Inviati", "Ordini\Errati", _
+            "Ordini\Parziali", "Ordini\Processati", "DDT\Ingresso", "Listini\Ingresso", "Trascodifica\Ingresso", "Trascodifica\Out"}
+            Assert.True(Directory.Exists(root & folder), folder)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub StartWithoutSettingsOpensTheMainWindowDisabledWithTheReason()
+        File.Delete(SettingsFile)
+        Common.ReportGenerale.Clear()
+        Common.FatalError = False
+
+        Bellavo.SPC.Client.My.MyApplication.InitializeClient()
+
+        Using main As frmMain = OpenMain()
+            Assert.True(Common.FatalError)
+            Assert.False(main.tsbStart.Enabled)
+            Assert.False(main.trwFolders.Enabled)
+            Assert.True(main.tsbImpostazioni.Enabled)
+            Assert.True(main.tsbAbout.Enabled)
+            Assert.StartsWith("Impostazioni mancanti", Assert.Single(Messages(main)))
+            Assert.Contains(Common.SETTINGS_FILE_NAME, CStr(Common.ReportGenerale.Table.Rows(0)("Descrizione")))
+        End Using
+        Common.FatalError = False
+    End Sub
+
+    <Fact>
+    Public Sub SettingsDialogShowsTheSavedValuesAndSavesThemWithThePasswordEncrypted()
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
+        GlobalSettings.SaveXML(SettingsFile)
+        Try
+            Using dialog As New frmSettings, answers As New DialogAnswerer(DialogResult.OK)
+                dialog.Show()
+                Assert.Equal("C001", dialog.txtCodiceAzienda.Text)
+                Assert.Equal("segreta", dialog.txtAuthPassword.Text)
+                dialog.txtAuthPassword.Text = "nuova-password"
+                dialog.txtPathFolders.Text = "/tmp/spc"
+
+                dialog.btOK.PerformClick()
+
+                Assert.Single(answers.Shown)
+            End Using
+            GlobalSettings.LoadFromXML(SettingsFile)
+            Assert.Equal("/tmp/spc\", GlobalSettings.Values.Generali.PathFolders)
+            Assert.NotEqual("nuova-password", GlobalSettings.Values.Generali.Password)
+            Assert.Equal("nuova-password", New Rijndael().DecryptString(GlobalSettings.Values.Generali.Password))
+        Finally
+            File.Delete(SettingsFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SettingsDialogRefusesAShortPasswordAndSavesNothing()
+        File.Delete(SettingsFile)
+        Using dialog As New frmSettings, answers As New DialogAnswerer(DialogResult.OK)
+            dialog.Show()
+            dialog.txtCodiceAzienda.Text = "C001"
+            dialog.txtAuthPassword.Text = " 1234 "
+            dialog.txtPathFolders.Text = "/tmp/spc"
+
+            dialog.btOK.PerformClick()
+
+            Assert.Single(answers.Shown)
+            Assert.NotEqual("", dialog.errProv1.GetError(dialog.txtAuthPassword))
+            Assert.Equal("", dialog.errProv1.GetError(dialog.txtCodiceAzienda))
+        End Using
+        Assert.False(File.Exists(SettingsFile))
+    End Sub
+
+    <Fact>
+    Public Sub CheckStartsWithTheProgramWhenSetAndStopsAndStartsAgainFromToolbarAndMenu()
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
+        GlobalSettings.Values.Generali.CheckDataOnStartup = True
+        Using main As frmMain = OpenMain()
+            Assert.True(CheckTimer(main).Enabled)
+            Assert.False(main.tsbStart.Enabled)
+
+            main.tsbStop.PerformClick()
+            Assert.False(CheckTimer(main).Enabled)
+            Assert.True(main.tsbStart.Enabled)
+            Assert.False(main.tsmiArresta.Enabled)
+
+            main.tsmiAvvia.PerformClick()
+            Assert.True(CheckTimer(main).Enabled)
+            Assert.True(main.tsbStop.Enabled)
+            main.tsbStop.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReportsViewListsTheMessagesAndDeletesAndResetsThem()
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
+        Common.ReportGenerale.Clear()
+        Common.ReportGenerale.AddMessage(Report.TipoMessaggio.Errore, "primo", "")
+        Common.ReportGenerale.AddMessage(Report.TipoMessaggio.Informazione, "secondo", "")
+        Common.ReportOrdiniInviati.Clear()
+        Common.ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Informazione, "ordine caricato", "", "4500001")
+        Using main As frmMain = OpenMain(), answers As New DialogAnswerer(DialogResult.Yes)
+            Assert.Equal(New String() {"secondo", "primo"}, Messages(main))
+            Assert.Equal("2", main.lblNumMessaggi.Text)
+
+            main.lswMessages.Items(0).Selected = True
+            main.tsbEliminaReport.PerformClick()
+            Assert.Equal(New String() {"primo"}, Messages(main))
+            Dim saved As New Report(Path.Combine(Application.StartupPath, "report", "generale.xml"))
+            saved.Load()
+            Assert.Equal("primo", Assert.Single(saved.Table.Rows.Cast(Of DataRow)())("Titolo"))
+
+            main.tsbResetReport.PerformClick()
+            Assert.Empty(Messages(main))
+            Assert.Equal(2, answers.Shown.Count)
+
+            main.trwFolders.SelectedNode = main.trwFolders.Nodes(0).Nodes(1)
+            Assert.Equal("Report: Ordini inviati", main.lblTitle.Text)
+            Assert.Equal(New String() {"ordine caricato"}, Messages(main))
+            Assert.Equal("4500001", main.lswMessages.Items(0).SubItems(main.lswMessages.Columns.IndexOf(main.ColumnHeader5)).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MessageDetailShowsTheDoubleClickedMessageAndStepsToTheNextAndPrevious()
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
+        Common.ReportGenerale.Clear()
+        Common.ReportGenerale.AddMessage(Report.TipoMessaggio.Errore, "primo", "riga 1|riga 2")
+        Common.ReportGenerale.AddMessage(Report.TipoMessaggio.Informazione, "secondo", "")
+        Dim seen As New List(Of String)
+        Dim use As Action(Of Form) = Sub(f)
+                                         Dim detail As frmNotificationItem = CType(f, frmNotificationItem)
+                                         seen.Add(detail.lblTipo.Text & ": " & detail.txtDescrizione.Text)
+                                         detail.btnNext.PerformClick()
+                                         seen.Add(detail.lblTipo.Text & ": " & detail.txtDescrizione.Text & " / " & detail.txtDettagli.Text)
+                                         detail.btnPrevious.PerformClick()
+                                         seen.Add(detail.lblTipo.Text & ": " & detail.txtDescrizione.Text)
+                                     End Sub
+        Using main As frmMain = OpenMain(), answers As New DialogAnswerer(DialogResult.OK, use)
+            main.lswMessages.Items(0).Selected = True
+            CallHandler(main, "lswMessages_DoubleClick")
+        End Using
+        Assert.Equal(New String() {"Informazione: secondo", "Errore: primo / riga 1" & Environment.NewLine & "riga 2", "Informazione: secondo"}, seen)
+    End Sub
+
+    ''' <summary>
+    ''' The update file lists one file: it is written beside the program, and the confirmation
+    ''' shown, only when the update's version is newer than the program's.
+    ''' </summary>
+    <Theory>
+    <InlineData("999.0", True)>
+    <InlineData("0.1", False)>
+    Public Sub CheckForUpdatesWritesTheListedFileOnlyForANewerVersion(ByVal version As String, ByVal updated As Boolean)
+        Dim data As String = TestFolders.NewFolder()
+        Directory.CreateDirectory(Path.Combine(data, "spcautoupdate"))
+        File.WriteAllText(Path.Combine(data, "spcautoupdate", "update.txt"), version & vbLf & "spc-update-probe.txt" & vbLf)
+        File.WriteAllText(Path.Combine(data, "spcautoupdate", "spc-update-probe.txt"), "nuova versione")
+        Dim target As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "spc-update-probe.txt")
+        File.Delete(target)
+        Dim url As String = Nothing
+        Dim server As PortalServer = TestFolders.StartPortal(data, url)
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
+        GlobalSettings.Values.AutoUpdate.RemotePath = url & "spcautoupdate/"
+        GlobalSettings.Values.AutoUpdate.UpdateFileName = ""
+        Try
+            Using main As frmMain = OpenMain(), answers As New DialogAnswerer(DialogResult.OK)
+                main.tsmiCheckNewData.PerformClick()
+
+                Assert.Equal(updated, File.Exists(target))
+                Assert.Equal(If(updated, 1, 0), answers.Shown.Count)
+            End Using
+        Finally
+            server.Stop()
+            File.Delete(target)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheProgramVersion()
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
+        Using main As frmMain = OpenMain(), answers As New DialogAnswerer(DialogResult.OK)
+            main.tsmiProductInfo.PerformClick()
+
+            Dim about As frmAbout = CType(Assert.Single(answers.Shown), frmAbout)
+            Assert.Equal(GetType(frmMain).Assembly.GetName().Version.ToString, about.lblVersion.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MinimizedWindowHidesInTheTrayAndMostraBringsItBack()
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
+        GlobalSettings.Values.Generali.HideOnTraybar = True
+        ' Xvfb has no window manager to minimize a shown window, so the window is minimized before
+        ' it is shown and its Resize handler runs as the minimize raises it.
+        Using main As New frmMain
+            main.WindowState = FormWindowState.Minimized
+            CallHandler(main, "frmMain_Resize")
+            Assert.True(main.nfiMain.Visible)
+            Assert.False(main.Visible)
+        End Using
+
+        Using main As frmMain = OpenMain()
+            main.nfiMain.Visible = True
+            main.Hide()
+            CallHandler(main, "tsmiNotifyMostra_Click")
+            Assert.False(main.nfiMain.Visible)
+            Assert.True(main.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExitAsksForConfirmationAndSavesTheReports()
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
+        Dim reportFile As String = Path.Combine(Application.StartupPath, "report", "ddt_scaricati.xml")
+        File.Delete(reportFile)
+        Common.ReportDDTScaricati.Clear()
+        Common.ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Informazione, "File DDT scaricato", "")
+        Dim main As frmMain = OpenMain()
+
+        Using answers As New DialogAnswerer(DialogResult.No)
+            main.tsmiEsci.PerformClick()
+            Assert.Single(answers.Shown)
+        End Using
+        Assert.False(main.IsDisposed)
+        Assert.False(File.Exists(reportFile))
+
+        Using answers As New DialogAnswerer(DialogResult.Yes)
+            main.tsmiEsci.PerformClick()
+        End Using
+        Assert.True(main.IsDisposed)
+        Assert.True(File.Exists(reportFile))
+    End Sub
+
+End Class
