@@ -46,10 +46,14 @@ Public Class ClientTests
         Assert.Equal("ORD1", File.ReadAllText(Path.Combine(root, "Ingresso", "ordine.txt")))
     End Sub
 
+    Private Shared Function PopupOf(ByVal notifier As Notifier) As Form
+        Return CType(GetType(Notifier).GetField("_popup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(notifier), Form)
+    End Function
+
     <Fact>
     Public Sub ShowNotifierOnThreadShowsThePopupAndReturnsOnceItHasClosed()
         Dim notifier As New Notifier(Common.NotifyPopupType.Errore)
-        Dim popup As Form = CType(GetType(Notifier).GetField("_popup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(notifier), Form)
+        Dim popup As Form = PopupOf(notifier)
         Dim wasVisible As Boolean
         Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
         AddHandler popup.Shown, Sub() wasVisible = popup.Visible
@@ -61,6 +65,24 @@ Public Class ClientTests
         Assert.True(wasVisible)
         Assert.True(watch.ElapsedMilliseconds >= 3900)
         Assert.True(popup.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub ShowNotifierShowsThePopupOnTheRunningMessageLoopUntilItClosesByItself()
+        Dim notifier As New Notifier(Common.NotifyPopupType.Informazione)
+        Dim popup As Form = PopupOf(notifier)
+        Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+
+        notifier.ShowNotifier("", "Nuovo DDT scaricato dal server")
+
+        Assert.True(popup.Visible)
+        Assert.Equal(Screen.PrimaryScreen.WorkingArea.Right, popup.Right)
+        Do While Not popup.IsDisposed AndAlso watch.ElapsedMilliseconds < 20000
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Assert.True(popup.IsDisposed)
+        Assert.True(watch.ElapsedMilliseconds >= 3900)
     End Sub
 
 End Class

@@ -167,6 +167,36 @@ Public Class UiTests
     End Sub
 
     <Fact>
+    Public Sub OpenFolderHandsTheReportsFolderToTheDesktop()
+        Dim root As String = TestFolders.NewFolder()
+        TestFolders.StartClient(root & "/", "segreta", NO_SERVICE)
+        ' A desktop's xdg-open that writes down the folder it was given.
+        Dim desktop As String = TestFolders.NewFolder()
+        File.WriteAllText(Path.Combine(desktop, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & desktop & "/opened""" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & Path.Combine(desktop, "xdg-open")).WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", desktop & ":" & searchPath)
+        Try
+            Using main As frmMain = OpenMain()
+                Assert.False(main.tsbOpenFolder.Visible)
+                main.trwFolders.SelectedNode = main.trwFolders.Nodes(0).Nodes(3)
+                Assert.True(main.tsbOpenFolder.Visible)
+
+                main.tsbOpenFolder.PerformClick()
+
+                Dim opened As String = Path.Combine(desktop, "opened")
+                Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+                Do Until File.Exists(opened) OrElse watch.ElapsedMilliseconds > 10000
+                    Threading.Thread.Sleep(50)
+                Loop
+                Assert.Equal(Path.Combine(root, "DDT", "Ingresso") & "/", File.ReadAllText(opened).Trim)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MessageDetailShowsTheDoubleClickedMessageAndStepsToTheNextAndPrevious()
         TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
         Common.ReportGenerale.Clear()

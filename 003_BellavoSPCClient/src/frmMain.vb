@@ -145,7 +145,13 @@ Public Class frmMain
         ' case.
         If Not m_CurrReport.FilesFolder = "" Then
             Dim myProc As New System.Diagnostics.Process
-            System.Diagnostics.Process.Start(m_CurrReport.FilesFolder)
+            ' Mono's shell execute hands no folder to the desktop on Linux, so there the folder goes
+            ' to xdg-open itself, with its separators made native.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                System.Diagnostics.Process.Start("xdg-open", """" & IO.Path.GetFullPath(m_CurrReport.FilesFolder) & """")
+            Else
+                System.Diagnostics.Process.Start(m_CurrReport.FilesFolder)
+            End If
         End If
     End Sub
 
