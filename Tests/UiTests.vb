@@ -137,6 +137,21 @@ Public Class UiTests
     End Sub
 
     <Fact>
+    Public Sub AnUnreachablePortalStopsTheCheckWithTheErrorShownAndReported()
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
+        GlobalSettings.Values.Generali.CheckDataOnStartup = True
+        Common.ReportGenerale.Clear()
+        Using main As frmMain = OpenMain(), answers As New DialogAnswerer(DialogResult.OK)
+            CallHandler(main, "CheckDataTimerEvent")
+
+            Assert.Equal(2, answers.Shown.Count)
+            Assert.False(CheckTimer(main).Enabled)
+            Assert.True(main.tsbStart.Enabled)
+            Assert.Equal(Bellavo.SPC.Client.My.Resources.Messaggi.msgAuthenticationGenericError, Assert.Single(CycleHarness.Titles(Common.ReportGenerale)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReportsViewListsTheMessagesAndDeletesAndResetsThem()
         TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
         Common.ReportGenerale.Clear()
