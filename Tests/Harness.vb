@@ -26,6 +26,22 @@ Friend Module TestFolders
     End Function
 
     ''' <summary>
+    ''' Runs a private member of frmMain that a test can't reach by itself here: an event handler
+    ''' (sender and e Nothing), or a method without arguments.
+    ''' </summary>
+    Public Sub CallPrivate(ByVal main As frmMain, ByVal method As String)
+        Dim member As Reflection.MethodInfo = GetType(frmMain).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        member.Invoke(main, If(member.GetParameters().Length = 0, Nothing, New Object() {Nothing, Nothing}))
+    End Sub
+
+    ''' <summary>
+    ''' frmMain's check-data timer, Nothing until the check first starts.
+    ''' </summary>
+    Public Function CheckTimer(ByVal main As frmMain) As Timers.Timer
+        Return CType(GetType(frmMain).GetField("m_CheckDataTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main), Timers.Timer)
+    End Function
+
+    ''' <summary>
     ''' Writes settings.config beside the program as frmSettings saves it, for a customer C001
     ''' whose documents live under pathFolders, and runs the program's start on it.
     ''' </summary>
@@ -75,7 +91,7 @@ Public Class CycleHarness
         Common.ReportOrdiniScaricati.Clear()
         Common.ReportDDTScaricati.Clear()
         m_Form = New frmMain
-        CallForm("startOperations")
+        TestFolders.CallPrivate(m_Form, "startOperations")
     End Sub
 
     ''' <summary>
@@ -91,7 +107,7 @@ Public Class CycleHarness
     ''' One tick of the check-data timer.
     ''' </summary>
     Public Sub RunCycle()
-        CallForm("CheckDataTimerEvent", Nothing, Nothing)
+        TestFolders.CallPrivate(m_Form, "CheckDataTimerEvent")
     End Sub
 
     Public Function ServerFile(ByVal ParamArray parts() As String) As String
@@ -110,12 +126,8 @@ Public Class CycleHarness
         Return report.Table.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Titolo"))).ToArray
     End Function
 
-    Private Sub CallForm(ByVal method As String, ByVal ParamArray args() As Object)
-        GetType(frmMain).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m_Form, args)
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
-        CType(GetType(frmMain).GetField("m_CheckDataTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m_Form), IDisposable).Dispose()
+        TestFolders.CheckTimer(m_Form).Dispose()
         m_Form.Dispose()
         m_Server.Stop()
     End Sub

@@ -23,17 +23,6 @@ Public Class UiTests
         Return main.lswMessages.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(column).Text).ToArray
     End Function
 
-    ''' <summary>
-    ''' Runs an event handler of frmMain that a test can't raise by itself here.
-    ''' </summary>
-    Private Shared Sub CallHandler(ByVal main As frmMain, ByVal handler As String)
-        GetType(frmMain).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, New Object() {Nothing, Nothing})
-    End Sub
-
-    Private Shared Function CheckTimer(ByVal main As frmMain) As Timers.Timer
-        Return CType(GetType(frmMain).GetField("m_CheckDataTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main), Timers.Timer)
-    End Function
-
     <Fact>
     Public Sub StartOpensTheMainWindowWithTheCompanyCodeAndTheFoldersUnderPathFolders()
         Dim root As String = TestFolders.NewFolder() & Path.DirectorySeparatorChar
@@ -121,16 +110,16 @@ Public Class UiTests
         TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
         GlobalSettings.Values.Generali.CheckDataOnStartup = True
         Using main As frmMain = OpenMain()
-            Assert.True(CheckTimer(main).Enabled)
+            Assert.True(TestFolders.CheckTimer(main).Enabled)
             Assert.False(main.tsbStart.Enabled)
 
             main.tsbStop.PerformClick()
-            Assert.False(CheckTimer(main).Enabled)
+            Assert.False(TestFolders.CheckTimer(main).Enabled)
             Assert.True(main.tsbStart.Enabled)
             Assert.False(main.tsmiArresta.Enabled)
 
             main.tsmiAvvia.PerformClick()
-            Assert.True(CheckTimer(main).Enabled)
+            Assert.True(TestFolders.CheckTimer(main).Enabled)
             Assert.True(main.tsbStop.Enabled)
             main.tsbStop.PerformClick()
         End Using
@@ -142,10 +131,10 @@ Public Class UiTests
         GlobalSettings.Values.Generali.CheckDataOnStartup = True
         Common.ReportGenerale.Clear()
         Using main As frmMain = OpenMain(), answers As New DialogAnswerer(DialogResult.OK)
-            CallHandler(main, "CheckDataTimerEvent")
+            TestFolders.CallPrivate(main, "CheckDataTimerEvent")
 
             Assert.Equal(2, answers.Shown.Count)
-            Assert.False(CheckTimer(main).Enabled)
+            Assert.False(TestFolders.CheckTimer(main).Enabled)
             Assert.True(main.tsbStart.Enabled)
             Assert.Equal(Bellavo.SPC.Client.My.Resources.Messaggi.msgAuthenticationGenericError, Assert.Single(CycleHarness.Titles(Common.ReportGenerale)))
         End Using
@@ -228,7 +217,7 @@ Public Class UiTests
                                      End Sub
         Using main As frmMain = OpenMain(), answers As New DialogAnswerer(DialogResult.OK, use)
             main.lswMessages.Items(0).Selected = True
-            CallHandler(main, "lswMessages_DoubleClick")
+            TestFolders.CallPrivate(main, "lswMessages_DoubleClick")
         End Using
         Assert.Equal(New String() {"Informazione: secondo", "Errore: primo / riga 1" & Environment.NewLine & "riga 2", "Informazione: secondo"}, seen)
     End Sub
@@ -284,7 +273,7 @@ Public Class UiTests
         ' it is shown and its Resize handler runs as the minimize raises it.
         Using main As New frmMain
             main.WindowState = FormWindowState.Minimized
-            CallHandler(main, "frmMain_Resize")
+            TestFolders.CallPrivate(main, "frmMain_Resize")
             Assert.True(main.nfiMain.Visible)
             Assert.False(main.Visible)
         End Using
@@ -292,7 +281,7 @@ Public Class UiTests
         Using main As frmMain = OpenMain()
             main.nfiMain.Visible = True
             main.Hide()
-            CallHandler(main, "tsmiNotifyMostra_Click")
+            TestFolders.CallPrivate(main, "tsmiNotifyMostra_Click")
             Assert.False(main.nfiMain.Visible)
             Assert.True(main.Visible)
         End Using

@@ -73,7 +73,7 @@ Public Class PortalServer
         request.Load(context.Request.InputStream)
         Dim body As XmlNode = request.GetElementsByTagName("Body", SOAP_NS)(0)
         Dim operation As XmlElement = body.SelectSingleNode("*")
-        Dim results As New List(Of KeyValuePair(Of String, Object))
+        Dim results As List(Of KeyValuePair(Of String, Object)) = Nothing
         Dim fault As String = Nothing
         Try
             results = Answer(operation)
