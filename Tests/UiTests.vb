@@ -140,14 +140,34 @@ Public Class UiTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The SAP numbers under their column, or Nothing when the list shows no SAP column.
+    ''' </summary>
+    Private Shared Function SapNumbers(ByVal main As frmMain) As String()
+        If Not main.lswMessages.Columns.Contains(main.ColumnHeader5) Then Return Nothing
+        Dim column As Integer = main.lswMessages.Columns.IndexOf(main.ColumnHeader5)
+        Return main.lswMessages.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(column).Text).ToArray
+    End Function
+
+    ''' <summary>
+    ''' The order reports hold more rows than Mono's list first makes room for (16), as after real
+    ''' cycles, and the SAP column comes and goes as the reports are switched.
+    ''' </summary>
     <Fact>
     Public Sub ReportsViewListsTheMessagesAndDeletesAndResetsThem()
         TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
         Common.ReportGenerale.Clear()
         Common.ReportGenerale.AddMessage(Report.TipoMessaggio.Errore, "primo", "")
         Common.ReportGenerale.AddMessage(Report.TipoMessaggio.Informazione, "secondo", "")
-        Common.ReportOrdiniInviati.Clear()
-        Common.ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Informazione, "ordine caricato", "", "4500001")
+        Dim orders As Integer() = Enumerable.Range(1, 20).ToArray
+        For Each order As Report In New Report() {Common.ReportOrdiniInviati, Common.ReportOrdiniScaricati}
+            order.Clear()
+            For Each n As Integer In orders
+                order.AddMessage(Report.TipoMessaggio.Informazione, "ordine " & n, "", "45000" & n)
+            Next
+        Next
+        Dim orderTitles As String() = orders.Reverse.Select(Function(n) "ordine " & n).ToArray
+        Dim sapNumbersShown As String() = orders.Reverse.Select(Function(n) "45000" & n).ToArray
         Using main As frmMain = OpenMain(), answers As New DialogAnswerer(DialogResult.Yes)
             Assert.Equal(New String() {"secondo", "primo"}, Messages(main))
             Assert.Equal("2", main.lblNumMessaggi.Text)
@@ -159,14 +179,26 @@ Public Class UiTests
             saved.Load()
             Assert.Equal("primo", Assert.Single(saved.Table.Rows.Cast(Of DataRow)())("Titolo"))
 
-            main.tsbResetReport.PerformClick()
-            Assert.Empty(Messages(main))
-            Assert.Equal(2, answers.Shown.Count)
-
             main.trwFolders.SelectedNode = main.trwFolders.Nodes(0).Nodes(1)
             Assert.Equal("Report: Ordini inviati", main.lblTitle.Text)
-            Assert.Equal(New String() {"ordine caricato"}, Messages(main))
-            Assert.Equal("4500001", main.lswMessages.Items(0).SubItems(main.lswMessages.Columns.IndexOf(main.ColumnHeader5)).Text)
+            Assert.Equal(orderTitles, Messages(main))
+            Assert.Equal(sapNumbersShown, SapNumbers(main))
+
+            main.trwFolders.SelectedNode = main.trwFolders.Nodes(0).Nodes(0)
+            Assert.Equal(New String() {"primo"}, Messages(main))
+            Assert.Null(SapNumbers(main))
+
+            main.trwFolders.SelectedNode = main.trwFolders.Nodes(0).Nodes(2)
+            Assert.Equal("Report: Ordini scaricati", main.lblTitle.Text)
+            Assert.Equal(orderTitles, Messages(main))
+            Assert.Equal(sapNumbersShown, SapNumbers(main))
+            Application.DoEvents()
+            Assert.True(main.Visible)
+
+            main.tsbResetReport.PerformClick()
+            Assert.Empty(Messages(main))
+            Assert.Empty(Common.ReportOrdiniScaricati.Table.Rows)
+            Assert.Equal(2, answers.Shown.Count)
         End Using
     End Sub
 

@@ -1105,6 +1105,18 @@ Public Class frmMain
             lswMessages.BeginUpdate()
 
             If Not m_CurrReport Is Nothing AndAlso Not m_CurrReport.Table Is Nothing Then
+                'Elimino la colonna "Sap Number"
+                If Not m_CurrReport.ShowSapNumber Then
+                    lswMessages.Columns.Remove(Me.ColumnHeader5)
+                Else
+                    If Not lswMessages.Columns.Contains(ColumnHeader5) Then
+                        Me.ColumnHeader5.Width = 110
+                        ' Inserted before the last column, so it comes back just ahead of the
+                        ' message column.
+                        Me.lswMessages.Columns.Insert(Me.lswMessages.Columns.Count - 1, Me.ColumnHeader5)
+                    End If
+                End If
+
                 'Inserisco ogni messaggio nella listView
                 For contaE = m_CurrReport.Table.Rows.Count - 1 To 0 Step -1
                     rowRep = m_CurrReport.Table.Rows(contaE)
@@ -1146,18 +1158,6 @@ Public Class frmMain
                     itemLst.SubItems.Add(rowRep("Titolo"))
                     itemLst.Tag = contaE.ToString
                 Next
-
-                'Elimino la colonna "Sap Number"
-                If Not m_CurrReport.ShowSapNumber Then
-                    lswMessages.Columns.Remove(Me.ColumnHeader5)
-                Else
-                    If Not lswMessages.Columns.Contains(ColumnHeader5) Then
-                        Me.ColumnHeader5.Width = 110
-                        ' Inserted before the last column, so it comes back just ahead of the
-                        ' message column.
-                        Me.lswMessages.Columns.Insert(Me.lswMessages.Columns.Count - 1, Me.ColumnHeader5)
-                    End If
-                End If
 
                 'Aggiorno numero di messaggi.
                 Me.lblNumMessaggi.Text = m_CurrReport.Table.Rows.Count.ToString
