@@ -297,26 +297,38 @@ Public Class UiTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Minimizes the shown window through the window manager that .ci/run starts on the display,
+    ''' as a user does.
+    ''' </summary>
     <Fact>
-    Public Sub MinimizedWindowHidesInTheTrayAndMostraBringsItBack()
+    Public Sub MinimizedWindowHidesInTheTrayMostraBringsItBackAndEsciEnds()
         TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
         GlobalSettings.Values.Generali.HideOnTraybar = True
-        ' Xvfb has no window manager to minimize a shown window, so the window is minimized before
-        ' it is shown and its Resize handler runs as the minimize raises it.
-        Using main As New frmMain
-            main.WindowState = FormWindowState.Minimized
-            TestFolders.CallPrivate(main, "frmMain_Resize")
-            Assert.True(main.nfiMain.Visible)
-            Assert.False(main.Visible)
-        End Using
+        Dim main As frmMain = OpenMain()
+        Dim settle As Action = Sub()
+                                   For i As Integer = 1 To 20
+                                       Application.DoEvents()
+                                       Threading.Thread.Sleep(50)
+                                   Next
+                               End Sub
 
-        Using main As frmMain = OpenMain()
-            main.nfiMain.Visible = True
-            main.Hide()
-            TestFolders.CallPrivate(main, "tsmiNotifyMostra_Click")
-            Assert.False(main.nfiMain.Visible)
-            Assert.True(main.Visible)
-        End Using
+        main.WindowState = FormWindowState.Minimized
+        settle()
+        Assert.True(main.nfiMain.Visible)
+        Assert.False(main.Visible)
+
+        main.tsmiNotifyMostra.PerformClick()
+        settle()
+        Assert.True(main.Visible)
+        Assert.Equal(FormWindowState.Normal, main.WindowState)
+        Assert.False(main.nfiMain.Visible)
+
+        main.WindowState = FormWindowState.Minimized
+        settle()
+        main.tsmiNotifyEsci.PerformClick()
+        Assert.True(main.IsDisposed)
+        Assert.False(main.nfiMain.Visible)
     End Sub
 
     <Fact>

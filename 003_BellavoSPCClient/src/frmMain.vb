@@ -90,8 +90,9 @@ Public Class frmMain
 
     Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' Hidden to the tray only when HideOnTraybar is set. tsmiNotifyMostra, or a double click
-        ' on the icon, brings the form back and hides the icon again.
-        If Me.WindowState = FormWindowState.Minimized AndAlso GlobalSettings.Values.Generali.HideOnTraybar Then
+        ' on the icon, brings the form back and hides the icon again. While the icon is shown the
+        ' form is already hidden, and Mono, still minimized, raises Resize as Mostra shows it.
+        If Me.WindowState = FormWindowState.Minimized AndAlso GlobalSettings.Values.Generali.HideOnTraybar AndAlso Not nfiMain.Visible Then
             nfiMain.Visible = True
             Me.Visible = False
         End If
@@ -248,12 +249,14 @@ Public Class frmMain
     End Function
 
     Private Sub tsmiNotifyMostra_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiNotifyMostra.Click
-        nfiMain.Visible = False
         Me.Visible = True
+        nfiMain.Visible = False
         Me.WindowState = FormWindowState.Normal
     End Sub
 
     Private Sub tsmiNotifyEsci_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiNotifyEsci.Click
+        ' Hidden first: under Mono an icon still shown at exit can hang the finalizer.
+        nfiMain.Visible = False
         Me.Close()
     End Sub
 
