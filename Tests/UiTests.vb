@@ -16,11 +16,19 @@ Public Class UiTests
     End Function
 
     ''' <summary>
+    ''' The text under the given column, or Nothing when the list does not show it.
+    ''' </summary>
+    Private Shared Function ColumnTexts(ByVal main As frmMain, ByVal header As ColumnHeader) As String()
+        If Not main.lswMessages.Columns.Contains(header) Then Return Nothing
+        Dim column As Integer = main.lswMessages.Columns.IndexOf(header)
+        Return main.lswMessages.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(column).Text).ToArray
+    End Function
+
+    ''' <summary>
     ''' The text under the Messaggio column.
     ''' </summary>
     Private Shared Function Messages(ByVal main As frmMain) As String()
-        Dim column As Integer = main.lswMessages.Columns.IndexOf(main.ColumnHeader4)
-        Return main.lswMessages.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(column).Text).ToArray
+        Return ColumnTexts(main, main.ColumnHeader4)
     End Function
 
     <Fact>
@@ -141,15 +149,6 @@ Public Class UiTests
     End Sub
 
     ''' <summary>
-    ''' The SAP numbers under their column, or Nothing when the list shows no SAP column.
-    ''' </summary>
-    Private Shared Function SapNumbers(ByVal main As frmMain) As String()
-        If Not main.lswMessages.Columns.Contains(main.ColumnHeader5) Then Return Nothing
-        Dim column As Integer = main.lswMessages.Columns.IndexOf(main.ColumnHeader5)
-        Return main.lswMessages.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(column).Text).ToArray
-    End Function
-
-    ''' <summary>
     ''' The order reports hold more rows than Mono's list first makes room for (16), as after real
     ''' cycles, and the SAP column comes and goes as the reports are switched.
     ''' </summary>
@@ -182,16 +181,16 @@ Public Class UiTests
             main.trwFolders.SelectedNode = main.trwFolders.Nodes(0).Nodes(1)
             Assert.Equal("Report: Ordini inviati", main.lblTitle.Text)
             Assert.Equal(orderTitles, Messages(main))
-            Assert.Equal(sapNumbersShown, SapNumbers(main))
+            Assert.Equal(sapNumbersShown, ColumnTexts(main, main.ColumnHeader5))
 
             main.trwFolders.SelectedNode = main.trwFolders.Nodes(0).Nodes(0)
             Assert.Equal(New String() {"primo"}, Messages(main))
-            Assert.Null(SapNumbers(main))
+            Assert.Null(ColumnTexts(main, main.ColumnHeader5))
 
             main.trwFolders.SelectedNode = main.trwFolders.Nodes(0).Nodes(2)
             Assert.Equal("Report: Ordini scaricati", main.lblTitle.Text)
             Assert.Equal(orderTitles, Messages(main))
-            Assert.Equal(sapNumbersShown, SapNumbers(main))
+            Assert.Equal(sapNumbersShown, ColumnTexts(main, main.ColumnHeader5))
             Application.DoEvents()
             Assert.True(main.Visible)
 
