@@ -26,11 +26,14 @@ Public Class CycleTests
             Assert.True(content.Length >= 500)
             File.WriteAllText(Common.CartelleOrdini.Out & "ordine.txt", content)
 
+            Dim before As String = Now.ToString("yyyyMMdd_HH")
             cycle.RunCycle()
+            Dim after As String = Now.ToString("yyyyMMdd_HH")
 
             Assert.Empty(Directory.GetFiles(Common.CartelleOrdini.Out))
             Dim sent As String = Path.GetFileName(Assert.Single(Directory.GetFiles(Common.CartelleOrdini.Inviati)))
             Assert.Matches("^C001_ordine_ts_\d{8}_\d{2}_\d{2}\.txt$", sent)
+            Assert.Contains(sent.Substring(15, 11), New String() {before, after})
             Assert.Equal(content, File.ReadAllText(cycle.ServerFile("C001", "ricevuti", sent)))
             Assert.Equal("File '" & sent & "' inviato correttamente al server", Assert.Single(CycleHarness.Titles(Common.ReportOrdiniInviati)))
         End Using

@@ -89,10 +89,9 @@ Public Class DocumentManager
             ' A name that already holds "_ts_" keeps its stamp, so files left from an earlier
             ' call are not stamped twice.
             If fileName.IndexOf("_ts_") <= 0 Then
-                ' "hh" is the 12-hour clock without AM/PM and there are no seconds, so at
-                ' 14:05 "ABC_ord1.csv" becomes "ABC_ord1_ts_<yyyyMMdd>_02_05.csv". That is the
-                ' same name as at 02:05.
-                fileNameTs = System.IO.Path.GetFileNameWithoutExtension(fileName) & "_ts_" & Now.ToString("yyyyMMdd_hh_mm") & System.IO.Path.GetExtension(fileName)
+                ' "HH" is the 24-hour clock and there are no seconds, so at 14:05
+                ' "ABC_ord1.csv" becomes "ABC_ord1_ts_<yyyyMMdd>_14_05.csv".
+                fileNameTs = System.IO.Path.GetFileNameWithoutExtension(fileName) & "_ts_" & Now.ToString("yyyyMMdd_HH_mm") & System.IO.Path.GetExtension(fileName)
                 File.Move(itemPath, CStr(System.IO.Path.GetDirectoryName(itemPath) & "\" & fileNameTs))
             End If
         Next
