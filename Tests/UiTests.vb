@@ -244,13 +244,13 @@ Public Class UiTests
                                          detail.btnNext.PerformClick()
                                          seen.Add(detail.lblTipo.Text & ": " & detail.txtDescrizione.Text & " / " & detail.txtDettagli.Text)
                                          detail.btnPrevious.PerformClick()
-                                         seen.Add(detail.lblTipo.Text & ": " & detail.txtDescrizione.Text)
+                                         seen.Add(detail.lblTipo.Text & ": " & detail.txtDescrizione.Text & " / " & detail.txtDettagli.Text)
                                      End Sub
         Using main As frmMain = OpenMain(), answers As New DialogAnswerer(DialogResult.OK, use)
             main.lswMessages.Items(0).Selected = True
             TestFolders.CallPrivate(main, "lswMessages_DoubleClick")
         End Using
-        Assert.Equal(New String() {"Informazione: secondo", "Errore: primo / riga 1" & Environment.NewLine & "riga 2", "Informazione: secondo"}, seen)
+        Assert.Equal(New String() {"Informazione: secondo", "Errore: primo / riga 1" & Environment.NewLine & "riga 2", "Informazione: secondo / "}, seen)
     End Sub
 
     ''' <summary>

@@ -58,6 +58,9 @@ Public Class frmNotificationItem
             If Me.CurrItem("Descrizione") IsNot DBNull.Value AndAlso Me.CurrItem("Descrizione") <> "" Then
                 ' Stored details use "|" as a line separator, e.g. "a|b" shows as two lines.
                 Me.txtDettagli.Text = CStr((Me.CurrItem("Descrizione"))).Replace("|", Environment.NewLine)
+            Else
+                ' A message without details clears those of the message shown before it.
+                Me.txtDettagli.Text = ""
             End If
         End If
     End Sub
