@@ -95,20 +95,33 @@ Public Class UiTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub SettingsDialogRefusesAShortPasswordAndSavesNothing()
-        File.Delete(SettingsFile)
+    ''' <summary>
+    ''' A refused field shows its error; a number too large to store passes the checks and fails
+    ''' the save. Either way one message box is shown and the dialog stays open.
+    ''' </summary>
+    <Theory>
+    <InlineData(" 1234 ", "120", "", "txtAuthPassword")>
+    <InlineData("segreta", "3a", "", "txtIntervalloVerifica")>
+    <InlineData("segreta", "120", "80a", "txtProxyPort")>
+    <InlineData("segreta", "99999999999", "", "")>
+    Public Sub SettingsDialogRefusesBadValuesStaysOpenAndSavesNothing(ByVal password As String, ByVal interval As String, ByVal port As String, ByVal refused As String)
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)
         Using dialog As New frmSettings, answers As New DialogAnswerer(DialogResult.OK)
             dialog.Show()
             dialog.txtCodiceAzienda.Text = "C001"
-            dialog.txtAuthPassword.Text = " 1234 "
+            dialog.txtAuthPassword.Text = password
             dialog.txtPathFolders.Text = "/tmp/spc"
+            dialog.txtIntervalloVerifica.Text = interval
+            dialog.chkProxyFlag.Checked = port <> ""
+            dialog.txtProxyPort.Text = port
 
             dialog.btOK.PerformClick()
 
             Assert.Single(answers.Shown)
-            Assert.NotEqual("", dialog.errProv1.GetError(dialog.txtAuthPassword))
-            Assert.Equal("", dialog.errProv1.GetError(dialog.txtCodiceAzienda))
+            Assert.True(dialog.Visible)
+            For Each field As Control In New Control() {dialog.txtCodiceAzienda, dialog.txtAuthPassword, dialog.txtIntervalloVerifica, dialog.txtProxyPort}
+                Assert.True((field.Name = refused) = (dialog.errProv1.GetError(field) <> ""), field.Name)
+            Next
         End Using
         Assert.False(File.Exists(SettingsFile))
     End Sub

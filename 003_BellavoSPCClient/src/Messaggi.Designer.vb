@@ -186,6 +186,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property msgURLWebServiceNonSpecificato() As String
+            Get
+                Return ResourceManager.GetString("msgURLWebServiceNonSpecificato", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property msgUpdateConfirm() As String
             Get
                 Return ResourceManager.GetString("msgUpdateConfirm", resourceCulture)

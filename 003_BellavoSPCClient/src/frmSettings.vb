@@ -128,14 +128,16 @@ Public Class frmSettings
         txtCodiceAzienda_Validating(Nothing, Nothing)
         txtAuthPassword_Validating(Nothing, Nothing)
         txtPathFolders_Validating(Nothing, Nothing)
+        txtIntervalloVerifica_Validating(Nothing, Nothing)
         txtProxyPort_Validating(Nothing, Nothing)
         txtURLWebService_Validating(Nothing, Nothing)
 
         If Me.m_isPageValid Then
-            SaveSettings()
-
-            Me.DialogResult = DialogResult.OK
-            Me.Close()
+            ' A failed save keeps the dialog open with the values typed.
+            If SaveSettings() = 0 Then
+                Me.DialogResult = DialogResult.OK
+                Me.Close()
+            End If
         Else
             MessageBox.Show(My.Resources.Messaggi.msgParametersSettingsError, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
@@ -177,7 +179,7 @@ Public Class frmSettings
     Private Sub txtURLWebService_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtURLWebService.Validating
         If txtURLWebService.Text.Trim = "" Then
             ' A "|" in the resource text becomes CR LF, so the error tooltip breaks across lines.
-            errProv1.SetError(txtURLWebService, My.Resources.Messaggi.msgCodiceAziendaNonSpecificato.Replace("|", Chr(13) & Chr(10)))
+            errProv1.SetError(txtURLWebService, My.Resources.Messaggi.msgURLWebServiceNonSpecificato.Replace("|", Chr(13) & Chr(10)))
             Me.m_isPageValid = False
         Else
             errProv1.SetError(txtURLWebService, "")
@@ -218,7 +220,7 @@ Public Class frmSettings
         If txtIntervalloVerifica.Text.Trim = "" Then
             errProv1.SetError(txtIntervalloVerifica, My.Resources.Messaggi.msgIntervalloVerificaNonSpecificato.Replace("|", Chr(13) & Chr(10)))
             Me.m_isPageValid = False
-        ElseIf Not System.Text.RegularExpressions.Regex.IsMatch(txtIntervalloVerifica.Text, "\d") Then
+        ElseIf Not System.Text.RegularExpressions.Regex.IsMatch(txtIntervalloVerifica.Text, "^\s*\d+\s*$") Then
             errProv1.SetError(txtIntervalloVerifica, My.Resources.Messaggi.msgIntervalloVerificaNonValido.Replace("|", Chr(13) & Chr(10)))
             Me.m_isPageValid = False
         Else
@@ -229,9 +231,8 @@ Public Class frmSettings
     Private Sub txtProxyPort_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtProxyPort.Validating
         ' An empty port is accepted.
         If txtProxyPort.Text.Trim <> "" Then
-            ' Same unanchored single-digit test as the interval. It runs only when a port was
-            ' typed.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(txtProxyPort.Text, "\d") Then
+            ' Same whole-number test as the interval. It runs only when a port was typed.
+            If Not System.Text.RegularExpressions.Regex.IsMatch(txtProxyPort.Text, "^\s*\d+\s*$") Then
                 errProv1.SetError(txtProxyPort, My.Resources.Messaggi.msgProxyPortNonValida.Replace("|", Chr(13) & Chr(10)))
                 Me.m_isPageValid = False
             Else
@@ -241,7 +242,8 @@ Public Class frmSettings
     End Sub
 
     ''' <summary>
-    ''' Copies every control into GlobalSettings.Values, then saves the XML file.
+    ''' Copies every control into GlobalSettings.Values, then saves the XML file. Gives 0 once
+    ''' saved and -1 when the copy or the save failed.
     ''' </summary>
     Private Function SaveSettings() As Integer
         Try
@@ -297,6 +299,7 @@ Public Class frmSettings
             ' Any exception while copying or saving is shown in full and logged, not rethrown.
             MessageBox.Show(Ex.ToString, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Common.LogsManager.AddMessage(LogMessageType.lmtERROR, Ex.ToString)
+            Return -1
         End Try
     End Function
 
