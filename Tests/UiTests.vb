@@ -146,6 +146,38 @@ Public Class UiTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The timer ticks on a thread-pool thread, as in the program; the status strip still changes
+    ''' on the window's thread only.
+    ''' </summary>
+    <Fact>
+    Public Sub TheCheckTimerShowsTheCycleInTheStatusBarFromTheWindowsThread()
+        Dim data As String = TestFolders.NewFolder()
+        File.WriteAllText(Path.Combine(data, "clienti.txt"), "C001;segreta" & vbLf)
+        Dim url As String = Nothing
+        Dim server As PortalServer = TestFolders.StartPortal(data, url)
+        TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", url & "spcwebservice/spc_webservice.asmx")
+        GlobalSettings.Values.Generali.IntervalloVerifica = 1
+        GlobalSettings.Values.Generali.CheckDataOnStartup = True
+        Dim windowThread As Integer = Threading.Thread.CurrentThread.ManagedThreadId
+        Dim changedOn As New List(Of Integer)
+        Try
+            Using main As frmMain = OpenMain()
+                AddHandler main.StatusStrip.ItemAdded, Sub() changedOn.Add(Threading.Thread.CurrentThread.ManagedThreadId)
+                Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+                Do Until main.StatusStrip.Items.Count = 1 AndAlso changedOn.Count >= 3 OrElse watch.ElapsedMilliseconds > 15000
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                Loop
+                main.tsbStop.PerformClick()
+            End Using
+        Finally
+            server.Stop()
+        End Try
+        Assert.True(changedOn.Count >= 3, "status changes: " & changedOn.Count)
+        Assert.All(changedOn, Sub(thread) Assert.Equal(windowThread, thread))
+    End Sub
+
     <Fact>
     Public Sub AnUnreachablePortalStopsTheCheckWithTheErrorShownAndReported()
         TestFolders.StartClient(TestFolders.NewFolder() & "/", "segreta", NO_SERVICE)

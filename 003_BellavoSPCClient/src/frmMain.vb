@@ -274,6 +274,13 @@ Public Class frmMain
     ''' </summary>
     Public Sub setStatusBar(ByVal status As StatusBarType)
 
+        ' The check timer's ticks come on a thread-pool thread: the strip is changed on the form's
+        ' thread.
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of StatusBarType)(AddressOf setStatusBar), status)
+            Exit Sub
+        End If
+
         If Not Me.WindowState = FormWindowState.Minimized Then
             Select Case status
                 Case StatusBarType.Ready
@@ -331,7 +338,8 @@ Public Class frmMain
         ' The interval is in milliseconds. A setting of 0 or less falls back to 30 s = 30000 ms,
         ' and a setting of 120 gives 120000 ms. The first cycle runs only after one full interval,
         ' also when started at load. Settings above 2147483 seconds overflow the Integer product
-        ' and throw.
+        ' and throw. The timer of the last start, stopped by now, is released.
+        If m_CheckDataTimer IsNot Nothing Then m_CheckDataTimer.Dispose()
         m_CheckDataTimer = New System.Timers.Timer(secCheckData * 1000)
         AddHandler m_CheckDataTimer.Elapsed, New System.Timers.ElapsedEventHandler(AddressOf CheckDataTimerEvent)
         m_CheckDataTimer.Enabled = True
