@@ -10,6 +10,7 @@ Public NotInheritable Class frmAbout
             ' Falls back to the assembly name when the AssemblyTitle attribute is empty.
             strAppName = System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
         End If
+        lblAppName.Text = strAppName
 
         ' ASSEMBLY VERSION
         lblVersion.Text = String.Format("{0}", My.Application.Info.Version.ToString)
