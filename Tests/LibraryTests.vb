@@ -37,6 +37,8 @@ Public Class LibraryTests
         Dim encrypted As String = cipher.EncryptString("segreta")
         Assert.NotEqual("segreta", encrypted)
         Assert.Equal("segreta", cipher.DecryptString(encrypted))
+        Assert.Equal("segreta", cipher.DecryptString("iL8hXarQ5wdZAqoyUtoorQ=="))
+        Assert.Equal("pässwörd-€", cipher.DecryptString(cipher.EncryptString("pässwörd-€")))
 
         Dim folder As String = TestFolders.NewFolder()
         File.WriteAllText(Path.Combine(folder, "ordine.txt"), "ORD1;ART-001;10" & vbCrLf & "ORD2;ART-002;5")

@@ -87,10 +87,11 @@ Public Class Rijndael
                 File.Delete(sourcePath)
             End If
         Finally
+            '/// The crypto stream goes first: it still writes to its target and uses its transform
+            If encryptStream IsNot Nothing Then encryptStream.Dispose()
             If fileToEncrypt IsNot Nothing Then fileToEncrypt.Dispose()
             If encryptedFile IsNot Nothing Then encryptedFile.Dispose()
             If tempEncryptTransform IsNot Nothing Then tempEncryptTransform.Dispose()
-            If encryptStream IsNot Nothing Then encryptStream.Dispose()
             rijndael = Nothing
         End Try
 
@@ -148,10 +149,11 @@ Public Class Rijndael
                 File.Delete(sourcePath)
             End If
         Finally
+            '/// The crypto stream goes first: it still writes to its target and uses its transform
+            If encryptStream IsNot Nothing Then encryptStream.Dispose()
             If fileToEncrypt IsNot Nothing Then fileToEncrypt.Dispose()
             If encryptedFile IsNot Nothing Then encryptedFile.Dispose()
             If tempEncryptTransform IsNot Nothing Then tempEncryptTransform.Dispose()
-            If encryptStream IsNot Nothing Then encryptStream.Dispose()
             rijndael = Nothing
         End Try
 
@@ -164,7 +166,7 @@ Public Class Rijndael
     '/// <returns></returns>
     Public Function EncryptString(ByVal source As String) As String
         Dim sourceKey() As Byte = Encoding.ASCII.GetBytes(Key.ToCharArray)
-        Dim data() As Byte = Encoding.ASCII.GetBytes(source.ToCharArray)
+        Dim data() As Byte = Encoding.UTF8.GetBytes(source.ToCharArray)
         Dim encryptTransform As ICryptoTransform
         Dim encryptStream As CryptoStream = Nothing
         Dim MemoryStreamObj As MemoryStream = Nothing
@@ -223,8 +225,6 @@ Public Class Rijndael
         Dim results() As Byte = New Byte(data.Length - 1) {}
         Dim rijndael As RijndaelManaged = Nothing
 
-        Dim result As New StringBuilder
-
         Try
 
             '/// Throw if nothing has been specified to decrypt
@@ -240,21 +240,14 @@ Public Class Rijndael
                 rijndael.CreateDecryptor(sourceKey, Me.InitVector), CryptoStreamMode.Read)
 
 
-            decryptStream.Read(results, 0, results.Length)
+            intCount = decryptStream.Read(results, 0, results.Length)
 
             '/// Release the handles
             MemoryStreamObj.Close()
             decryptStream.Close()
 
-            For intCount = 0 To results.GetLength(0) - 1
-                If results(intCount) > 0 Then
-                    result.Append(Convert.ToChar(results(intCount)))
-                End If
-            Next
-
-
-            '/// Convert the decrypted stream to a printable string
-            rv = result.ToString
+            '/// Convert the decrypted bytes to a printable string, UTF-8 as EncryptString wrote them
+            rv = Encoding.UTF8.GetString(results, 0, intCount)
         Finally
             If MemoryStreamObj IsNot Nothing Then MemoryStreamObj.Dispose()
             If decryptStream IsNot Nothing Then decryptStream.Dispose()
