@@ -14,7 +14,14 @@ Public Class LibraryTests
         log.AddMessage(LogMessageType.lmtERROR, "connessione fallita")
         File.WriteAllText(oldFile, "")
         File.WriteAllText(keptFile, "")
-        log.ClearMessages()
+        ' The names hold Gregorian dates, whatever the calendar of the user's culture.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("th-TH")
+        Try
+            log.ClearMessages()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
 
         Assert.Contains("""error"",""connessione fallita""", File.ReadAllText(dayFile))
         Assert.False(File.Exists(oldFile))

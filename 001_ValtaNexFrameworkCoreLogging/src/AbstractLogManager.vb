@@ -7,8 +7,8 @@ Public MustInherit Class AbstractLogManager
     Implements IDisposable
 
     ''' <summary>
-    ''' Gets a trailing separator whenever the assigned value contains one. File names are
-    ''' appended directly to it.
+    ''' Gets a trailing separator whenever the assigned value contains one or is a folder name
+    ''' without one. File names are appended directly to it.
     ''' </summary>
     Protected logFilesPath As String
     Protected appName As String = "unknown"
@@ -65,8 +65,12 @@ Public MustInherit Class AbstractLogManager
                 logFilesPath = value.Trim & "\"
             ElseIf value.IndexOf("/") >= 0 And Not value.Trim.EndsWith("/") = True Then
                 logFilesPath = value.Trim & "/"
+            ElseIf value.Trim <> "" And Not value.Trim.EndsWith(":") And value.IndexOf("\") < 0 And value.IndexOf("/") < 0 Then
+                ' A folder name with no slashes, e.g. "log", gets the platform's separator, so
+                ' the files go inside it.
+                logFilesPath = value.Trim & IO.Path.DirectorySeparatorChar
             Else
-                'Either the path is empty, is just a drive letter, has no slashes
+                'Either the path is empty, is just a drive letter
                 '...or already has a trailing slash.
                 logFilesPath = value.Trim
             End If
@@ -163,7 +167,7 @@ Public MustInherit Class AbstractLogManager
             Dim isValid As Boolean = False
 
             For i = 0 To forbiddenChars.Length - 1
-                If value.LastIndexOf(forbiddenChars(i)) > 0 Then
+                If value.LastIndexOf(forbiddenChars(i)) >= 0 Then
                     isValid = True
                     Exit For
                 End If

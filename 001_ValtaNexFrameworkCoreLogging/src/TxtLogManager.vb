@@ -85,18 +85,16 @@ Public Class TxtLogManager
             day = CType(simpleDate.GetDayOfMonth(Date.Today), String)
             If day.Length = 1 Then day = "0" & day
 
-            'We get hour, minutes and seconds
+            'We get hour, minutes and seconds, all from one reading of the clock
             Dim tnow As Date = Date.Now
             ' Hour is 0 to 23, padded the same way, so nine past five seconds after nine reads
             ' "09:09:05".
             hour = tnow.Hour.ToString
             If hour.Length = 1 Then hour = "0" & hour
 
-            tnow = Date.Now
             minutes = tnow.Minute.ToString
             If minutes.Length = 1 Then minutes = "0" & minutes
 
-            tnow = Date.Now
             seconds = tnow.Second.ToString
             If seconds.Length = 1 Then seconds = "0" & seconds
 
@@ -170,8 +168,9 @@ Public Class TxtLogManager
                     ' "?" in the search pattern matches any character, so a non-numeric date
                     ' part makes ParseExact throw. A file is deleted once its age in days
                     ' reaches LogDuration: with 1 only today's file is kept, and with 7 files
-                    ' aged 0 to 6 days are kept.
-                    today = Date.ParseExact(strYear & "-" & strMonth & "-" & strDay, "yyyy-MM-dd", CultureInfo.CurrentCulture)
+                    ' aged 0 to 6 days are kept. The names hold Gregorian dates (WriteMessage), so
+                    ' they are read with the invariant culture, whatever the user's calendar.
+                    today = Date.ParseExact(strYear & "-" & strMonth & "-" & strDay, "yyyy-MM-dd", CultureInfo.InvariantCulture)
 
                     'We delete only those lower than logDuration for today's date
                     If (Date.Today.Subtract(today).Days > logDurationValue - 1) Then files(count).Delete()
