@@ -44,6 +44,7 @@ Public Class LibraryTests
         Dim encrypted As String = cipher.EncryptString("segreta")
         Assert.NotEqual("segreta", encrypted)
         Assert.Equal("segreta", cipher.DecryptString(encrypted))
+        ' As a settings.config saved before strings went UTF-8 holds it.
         Assert.Equal("segreta", cipher.DecryptString("iL8hXarQ5wdZAqoyUtoorQ=="))
         Assert.Equal("pässwörd-€", cipher.DecryptString(cipher.EncryptString("pässwörd-€")))
 
