@@ -164,17 +164,16 @@ Public MustInherit Class AbstractLogManager
             'less than, greater than, pipe character
             Dim forbiddenChars() As String = {"\", "/", ":", "*", "?", """", "<", ">", "|"}
             Dim i As Integer
-            Dim isValid As Boolean = False
+            Dim hasForbiddenChar As Boolean = False
 
             For i = 0 To forbiddenChars.Length - 1
                 If value.LastIndexOf(forbiddenChars(i)) >= 0 Then
-                    isValid = True
+                    hasForbiddenChar = True
                     Exit For
                 End If
             Next i
 
-            ' Thrown when the loop found a forbidden character.
-            If isValid Then Throw New InvalidFileNameException()
+            If hasForbiddenChar Then Throw New InvalidFileNameException()
 
             ' A blank value gives names with no extension. Otherwise the value is trimmed and
             ' given a dot, so "txt" becomes ".txt".

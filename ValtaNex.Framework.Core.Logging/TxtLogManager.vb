@@ -62,10 +62,7 @@ Public Class TxtLogManager
 
         'We get the current date and store date values in the appropriate variables as strings.
         'We are using system values for culture in order to avoid confusion with filename formatting.
-        Dim simpleDate As New Globalization.GregorianCalendar()
-
-        'We use a boolean flag to detect when the file is just being created.
-        Dim freshFile As Boolean = False
+        Dim calendar As New Globalization.GregorianCalendar()
 
         ' Any failure here becomes LogWriteEntryException without the original exception
         ' attached. That includes a Nothing ApplicationName failing on Trim, and a folder or
@@ -73,16 +70,16 @@ Public Class TxtLogManager
         Try
 
             'We first get the real year
-            year = CType(simpleDate.GetYear(Date.Today), String)
+            year = CType(calendar.GetYear(Date.Today), String)
 
             'We get the 1-based month number.
-            month = CType(simpleDate.GetMonth(Date.Today), String)
+            month = CType(calendar.GetMonth(Date.Today), String)
             ' Two-digit padding keeps names fixed width, which the "????-??-??" pattern and
             ' the Substring offsets in ClearMessages rely on. For example, month 3 gives "03".
             If month.Length = 1 Then month = "0" & month
 
             'We get the 1-based day of month.
-            day = CType(simpleDate.GetDayOfMonth(Date.Today), String)
+            day = CType(calendar.GetDayOfMonth(Date.Today), String)
             If day.Length = 1 Then day = "0" & day
 
             'We get hour, minutes and seconds, all from one reading of the clock
@@ -129,8 +126,7 @@ Public Class TxtLogManager
     ''' log files from this components, e.g.: "test.log", "my_error.log"</remarks>
     Public Overrides Function ClearMessages() As Integer
 
-        ' Holds the date parsed from each file name, not the current date.
-        Dim today As Date
+        Dim fileDate As Date
 
         Dim dirInfo As DirectoryInfo
         Dim files() As FileInfo
@@ -170,10 +166,10 @@ Public Class TxtLogManager
                     ' reaches LogDuration: with 1 only today's file is kept, and with 7 files
                     ' aged 0 to 6 days are kept. The names hold Gregorian dates (WriteMessage), so
                     ' they are read with the invariant culture, whatever the user's calendar.
-                    today = Date.ParseExact(strYear & "-" & strMonth & "-" & strDay, "yyyy-MM-dd", CultureInfo.InvariantCulture)
+                    fileDate = Date.ParseExact(strYear & "-" & strMonth & "-" & strDay, "yyyy-MM-dd", CultureInfo.InvariantCulture)
 
                     'We delete only those lower than logDuration for today's date
-                    If (Date.Today.Subtract(today).Days > logDurationValue - 1) Then files(count).Delete()
+                    If (Date.Today.Subtract(fileDate).Days > logDurationValue - 1) Then files(count).Delete()
 
                 Next count
                 'Release array of files.

@@ -44,7 +44,7 @@ Public Class Rijndael
         Dim bytesEncrypted As Long = 0
         Dim fileToEncrypt As FileStream = Nothing
         Dim encryptedFile As FileStream = Nothing
-        Dim encryptedFileLength As Long
+        Dim fileToEncryptLength As Long
         Dim tempEncryptTransform As ICryptoTransform = Nothing
         Dim encryptStream As CryptoStream = Nothing
 
@@ -62,14 +62,14 @@ Public Class Rijndael
             encryptedFile = New FileStream(destPath, FileMode.OpenOrCreate, FileAccess.Write)
             encryptedFile.SetLength(0)
 
-            encryptedFileLength = fileToEncrypt.Length
+            fileToEncryptLength = fileToEncrypt.Length
 
             '/// Set up the encryption variables
             rijndael = New RijndaelManaged
             tempEncryptTransform = rijndael.CreateEncryptor(sourceKey, Me.InitVector)
             encryptStream = New CryptoStream(encryptedFile, tempEncryptTransform, CryptoStreamMode.Write)
 
-            While (bytesEncrypted < encryptedFileLength)
+            While (bytesEncrypted < fileToEncryptLength)
                 '/// Read in the file a block at a time
                 '/// until the original file has been totally encrypted
                 bytesRead = fileToEncrypt.Read(buffer, 0, 5128)
@@ -103,12 +103,12 @@ Public Class Rijndael
         Dim buffer(5128) As Byte
         Dim rijndael As RijndaelManaged
         Dim bytesRead As Integer
-        Dim bytesEncrypted As Long = 0
-        Dim fileToEncrypt As FileStream = Nothing
-        Dim encryptedFile As FileStream = Nothing
-        Dim encryptedFileLength As Long
-        Dim tempEncryptTransform As ICryptoTransform = Nothing
-        Dim encryptStream As CryptoStream = Nothing
+        Dim bytesDecrypted As Long = 0
+        Dim fileToDecrypt As FileStream = Nothing
+        Dim decryptedFile As FileStream = Nothing
+        Dim fileToDecryptLength As Long
+        Dim decryptTransform As ICryptoTransform = Nothing
+        Dim decryptStream As CryptoStream = Nothing
 
         rijndael = Nothing
 
@@ -118,31 +118,31 @@ Public Class Rijndael
             End If
 
             '/// Read in the file to decrypt
-            fileToEncrypt = New FileStream(sourcePath, FileMode.Open, FileAccess.Read)
+            fileToDecrypt = New FileStream(sourcePath, FileMode.Open, FileAccess.Read)
 
             '/// Create a file to save the contents on once it has been decrypted
-            encryptedFile = New FileStream(destPath, FileMode.OpenOrCreate, FileAccess.Write)
-            encryptedFile.SetLength(0)
+            decryptedFile = New FileStream(destPath, FileMode.OpenOrCreate, FileAccess.Write)
+            decryptedFile.SetLength(0)
 
-            encryptedFileLength = fileToEncrypt.Length
+            fileToDecryptLength = fileToDecrypt.Length
 
             '/// Set up the decryption variables
             rijndael = New RijndaelManaged
-            tempEncryptTransform = rijndael.CreateDecryptor(sourceKey, Me.InitVector)
-            encryptStream = New CryptoStream(encryptedFile, tempEncryptTransform, CryptoStreamMode.Write)
+            decryptTransform = rijndael.CreateDecryptor(sourceKey, Me.InitVector)
+            decryptStream = New CryptoStream(decryptedFile, decryptTransform, CryptoStreamMode.Write)
 
-            While (bytesEncrypted < encryptedFileLength)
+            While (bytesDecrypted < fileToDecryptLength)
                 '/// Read in the file a block at a time
                 '/// until the original file has been totally decrypted
-                bytesRead = fileToEncrypt.Read(buffer, 0, 5128)
-                encryptStream.Write(buffer, 0, bytesRead)
-                bytesEncrypted = bytesEncrypted + (bytesRead / rijndael.BlockSize) * rijndael.BlockSize
+                bytesRead = fileToDecrypt.Read(buffer, 0, 5128)
+                decryptStream.Write(buffer, 0, bytesRead)
+                bytesDecrypted = bytesDecrypted + (bytesRead / rijndael.BlockSize) * rijndael.BlockSize
             End While
 
             '/// Close all the file handles
-            encryptStream.Close()
-            fileToEncrypt.Close()
-            encryptedFile.Close()
+            decryptStream.Close()
+            fileToDecrypt.Close()
+            decryptedFile.Close()
 
             '/// Delete the source file if required
             If (deleteSource = True) Then
@@ -150,10 +150,10 @@ Public Class Rijndael
             End If
         Finally
             '/// The crypto stream goes first: it still writes to its target and uses its transform
-            If encryptStream IsNot Nothing Then encryptStream.Dispose()
-            If fileToEncrypt IsNot Nothing Then fileToEncrypt.Dispose()
-            If encryptedFile IsNot Nothing Then encryptedFile.Dispose()
-            If tempEncryptTransform IsNot Nothing Then tempEncryptTransform.Dispose()
+            If decryptStream IsNot Nothing Then decryptStream.Dispose()
+            If fileToDecrypt IsNot Nothing Then fileToDecrypt.Dispose()
+            If decryptedFile IsNot Nothing Then decryptedFile.Dispose()
+            If decryptTransform IsNot Nothing Then decryptTransform.Dispose()
             rijndael = Nothing
         End Try
 
@@ -170,7 +170,7 @@ Public Class Rijndael
         Dim encryptTransform As ICryptoTransform
         Dim encryptStream As CryptoStream = Nothing
         Dim MemoryStreamObj As MemoryStream = Nothing
-        Dim inputStream() As Byte
+        Dim encrypted() As Byte
         Dim rijndael As RijndaelManaged = Nothing
         Dim rv As String
         Try
@@ -191,7 +191,7 @@ Public Class Rijndael
 
             encryptStream.Write(data, 0, data.Length)
             encryptStream.FlushFinalBlock()
-            inputStream = MemoryStreamObj.ToArray()
+            encrypted = MemoryStreamObj.ToArray()
 
             '/// Release the handles
             MemoryStreamObj.Close()
@@ -199,7 +199,7 @@ Public Class Rijndael
 
             '/// Convert the encrypted stream to a printable string
             '/// Base64 encoding is better than UTF8 for international strings
-            rv = Convert.ToBase64String(inputStream)
+            rv = Convert.ToBase64String(encrypted)
         Finally
             If MemoryStreamObj IsNot Nothing Then MemoryStreamObj.Dispose()
             If encryptStream IsNot Nothing Then encryptStream.Dispose()
