@@ -492,7 +492,7 @@ Public Class frmMain
         Dim filesList() As String = Nothing
         Dim ws As ServiceInterface = Nothing
         Dim res As Integer
-        Dim tmpErr As String
+        Dim tmpTitle As String
         Dim tmpDesc As String
         Dim filePath As String
 
@@ -511,7 +511,7 @@ Public Class frmMain
                 ws = New ServiceInterface()
 
                 For Each filePath In filesList
-                    tmpErr = ""
+                    tmpTitle = ""
                     tmpDesc = ""
                     Try
 
@@ -519,34 +519,34 @@ Public Class frmMain
 
                         If res <= 0 Then
                             'Errore durante l'invio
-                            tmpErr = "Errore nell'invio del file '" & IO.Path.GetFileName(filePath) & "'"
+                            tmpTitle = "Errore nell'invio del file '" & IO.Path.GetFileName(filePath) & "'"
                             tmpDesc = errDesc
-                            ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
+                            ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                             If GlobalSettings.Values.Notify.AlertOnErrors Then
                                 m_Notifier = New Notifier(NotifyPopupType.Errore)
-                                m_Notifier.ShowNotifierOnThread("", tmpErr)
+                                m_Notifier.ShowNotifierOnThread("", tmpTitle)
                             End If
                         Else
                             'Invio avvenuto con successo
-                            tmpErr = "File '" & IO.Path.GetFileName(filePath) & "' inviato correttamente al server"
+                            tmpTitle = "File '" & IO.Path.GetFileName(filePath) & "' inviato correttamente al server"
                             tmpDesc = ""
                             da.Orders_ChangeStatus(StatiOrdine.Inviato, filePath)
-                            ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Informazione, tmpErr, tmpDesc)
+                            ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Informazione, tmpTitle, tmpDesc)
                             If GlobalSettings.Values.Notify.AlertOnSendOrders Then
                                 m_Notifier = New Notifier(NotifyPopupType.Informazione)
-                                m_Notifier.ShowNotifierOnThread("", tmpErr)
+                                m_Notifier.ShowNotifierOnThread("", tmpTitle)
                             End If
                         End If
 
                     Catch ex As Exception
                         'Errore nell'invio
-                        tmpErr = "Errore nell'invio del file '" & IO.Path.GetFileName(filePath) & "'"
+                        tmpTitle = "Errore nell'invio del file '" & IO.Path.GetFileName(filePath) & "'"
                         tmpDesc = ex.Message
-                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
+                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                         LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
-                            m_Notifier.ShowNotifierOnThread("", tmpErr)
+                            m_Notifier.ShowNotifierOnThread("", tmpTitle)
                         End If
                     End Try
                 Next
@@ -591,7 +591,7 @@ Public Class frmMain
 
                 For Each filePath In filesList
 
-                    Dim tmpErr As String = ""
+                    Dim tmpTitle As String = ""
                     Dim tmpMessage As String = ""
                     Dim tmpDesc As String = ""
                     Dim fileStatus As Integer = 0
@@ -602,10 +602,10 @@ Public Class frmMain
 
                         If res <= 0 Then
                             'Errore durante la verifica stato
-                            tmpErr = "Errore durante la verifica del file '" & IO.Path.GetFileName(filePath) & "'"
+                            tmpTitle = "Errore durante la verifica del file '" & IO.Path.GetFileName(filePath) & "'"
                             tmpMessage = My.Resources.Messaggi.msgCheckOrderStatusError
                             tmpDesc = errDesc
-                            ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
+                            ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                             LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
                             If GlobalSettings.Values.Notify.AlertOnErrors Then
                                 m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -615,10 +615,10 @@ Public Class frmMain
                             If fileStatus = 1 Then
                                 'Cambio lo stato del file
                                 da.Orders_ChangeStatus(StatiOrdine.Processato, filePath)
-                                tmpErr = "File '" & IO.Path.GetFileName(filePath) & "' processato correttamente dal server"
+                                tmpTitle = "File '" & IO.Path.GetFileName(filePath) & "' processato correttamente dal server"
                                 tmpMessage = My.Resources.Messaggi.msgOrderProcessConfirm
                                 tmpDesc = ""
-                                ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Informazione, tmpErr, tmpDesc)
+                                ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Informazione, tmpTitle, tmpDesc)
                                 If GlobalSettings.Values.Notify.AlertOnOrderChangeStatus Then
                                     m_Notifier = New Notifier(NotifyPopupType.Informazione)
                                     m_Notifier.ShowNotifierOnThread("", tmpMessage)
@@ -628,10 +628,10 @@ Public Class frmMain
 
                     Catch ex As Exception
                         'Errore
-                        tmpErr = "Errore durante la verifica del file '" & IO.Path.GetFileName(filePath) & "'"
+                        tmpTitle = "Errore durante la verifica del file '" & IO.Path.GetFileName(filePath) & "'"
                         tmpMessage = My.Resources.Messaggi.msgCheckOrderStatusError
                         tmpDesc = ex.Message
-                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
+                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                         LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -669,7 +669,7 @@ Public Class frmMain
         Dim res As Integer
 
         Try
-            Dim filePath, tmpErr, tmpMessage, tmpDesc As String
+            Dim filePath, tmpTitle, tmpMessage, tmpDesc As String
             Dim fileStatus As Integer
             Dim errDescArr() As String = {}
             Dim orderNoArr() As String = {}
@@ -684,7 +684,7 @@ Public Class frmMain
 
                 For Each filePath In filesList
 
-                    tmpErr = ""
+                    tmpTitle = ""
                     tmpMessage = ""
                     tmpDesc = ""
                     fileStatus = 0
@@ -698,11 +698,11 @@ Public Class frmMain
                         ' per-file Catch.
                         If res <= 0 Then
                             'Errore durante la verifica stato
-                            tmpErr = "Errore durante la verifica del file '" & IO.Path.GetFileName(filePath) & "'"
+                            tmpTitle = "Errore durante la verifica del file '" & IO.Path.GetFileName(filePath) & "'"
                             tmpMessage = My.Resources.Messaggi.msgCheckOrderLoadError
                             tmpDesc = errDescArr(0)
                             LogsManager.AddMessage(LogMessageType.lmtERROR, errDescArr(0))
-                            ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
+                            ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                             If GlobalSettings.Values.Notify.AlertOnErrors Then
                                 m_Notifier = New Notifier(NotifyPopupType.Errore)
                                 m_Notifier.ShowNotifierOnThread("", tmpMessage)
@@ -712,10 +712,10 @@ Public Class frmMain
                             If fileStatus = -1 Then
                                 'c'e' stato un errore nel caricamento.
                                 da.Orders_ChangeStatus(StatiOrdine.Errato, filePath)
-                                tmpErr = "Errore durante il caricamento del file '" & IO.Path.GetFileName(filePath) & "'"
+                                tmpTitle = "Errore durante il caricamento del file '" & IO.Path.GetFileName(filePath) & "'"
                                 tmpMessage = My.Resources.Messaggi.msgCheckOrderLoadError
                                 tmpDesc = errDescArr(0)
-                                ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
+                                ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                                 If GlobalSettings.Values.Notify.AlertOnErrors Then
                                     m_Notifier = New Notifier(NotifyPopupType.Errore)
                                     m_Notifier.ShowNotifierOnThread("", tmpMessage)
@@ -726,10 +726,10 @@ Public Class frmMain
                                 If fileStatus = 1 Then
                                     'Caricamento parziale del file
                                     da.Orders_ChangeStatus(StatiOrdine.Parziale, filePath)
-                                    tmpErr = "File '" & IO.Path.GetFileName(filePath) & "' caricato parzialmente. Verificare gli ordini errati"
+                                    tmpTitle = "File '" & IO.Path.GetFileName(filePath) & "' caricato parzialmente. Verificare gli ordini errati"
                                     tmpMessage = My.Resources.Messaggi.msgCheckOrderLoadError
                                     tmpDesc = ""
-                                    ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
+                                    ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                                 Else
                                     da.Orders_ChangeStatus(StatiOrdine.Caricato, filePath)
                                 End If
@@ -740,19 +740,19 @@ Public Class frmMain
                                     ' alike. Only loaded orders carry their order number into the
                                     ' report.
                                     If errDescArr(k).Trim = "" Then
-                                        tmpErr = "L'ordine con n° Bellavo '" & orderNoArr(k) & "' presente nel file '" & IO.Path.GetFileName(filePath) & "' è stato caricato correttamente "
+                                        tmpTitle = "L'ordine con n° Bellavo '" & orderNoArr(k) & "' presente nel file '" & IO.Path.GetFileName(filePath) & "' è stato caricato correttamente "
                                         tmpMessage = My.Resources.Messaggi.msgOrderLoadConfirm
                                         tmpDesc = ""
-                                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Informazione, tmpErr, tmpDesc, orderNoArr(k))
+                                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Informazione, tmpTitle, tmpDesc, orderNoArr(k))
                                         If GlobalSettings.Values.Notify.AlertOnOrderChangeStatus Then
                                             m_Notifier = New Notifier(NotifyPopupType.Informazione)
                                             m_Notifier.ShowNotifierOnThread("", tmpMessage)
                                         End If
                                     Else
-                                        tmpErr = "Errore nel caricamento di un ordine presente nel file '" & IO.Path.GetFileName(filePath) & "'"
+                                        tmpTitle = "Errore nel caricamento di un ordine presente nel file '" & IO.Path.GetFileName(filePath) & "'"
                                         tmpMessage = My.Resources.Messaggi.msgCheckOrderLoadError
                                         tmpDesc = errDescArr(k)
-                                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
+                                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                                             m_Notifier = New Notifier(NotifyPopupType.Errore)
                                             m_Notifier.ShowNotifierOnThread("", tmpMessage)
@@ -764,10 +764,10 @@ Public Class frmMain
 
                     Catch ex As Exception
                         'Errore
-                        tmpErr = "Errore durante la verifica del file '" & IO.Path.GetFileName(filePath) & "'"
+                        tmpTitle = "Errore durante la verifica del file '" & IO.Path.GetFileName(filePath) & "'"
                         tmpMessage = My.Resources.Messaggi.msgCheckOrderLoadError
                         tmpDesc = ex.Message
-                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpErr, tmpDesc)
+                        ReportOrdiniInviati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                         LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
@@ -791,53 +791,53 @@ Public Class frmMain
 #Region " Scaricamento ordini "
 
     ''' <summary>
-    ''' Ordini_DownloadList fills three parallel arrays read at the same index. errList holds the
-    ''' customer number text used in the messages, listOrderNo is used to download and listIDs is
-    ''' used to mark the order as downloaded. The length of errList drives the loop, so the other
-    ''' two must be at least as long.
+    ''' Ordini_DownloadList fills three parallel arrays read at the same index. listCustomerNo holds
+    ''' the customer number text used in the messages, listOrderNo is used to download and listIDs
+    ''' is used to mark the order as downloaded. The length of listCustomerNo drives the loop, so
+    ''' the other two must be at least as long.
     ''' </summary>
     Private Sub downloadOrders()
 
         Dim da As DocumentManager = Nothing
         Dim ws As ServiceInterface = Nothing
         Dim res As Integer
-        Dim errList() As String = Nothing
+        Dim listCustomerNo() As String = Nothing
         Dim listIDs() As String = Nothing
         Dim listOrderNo() As String = Nothing
         Dim errDesc As String = ""
-        Dim tmpErrMess As String = ""
-        Dim tmpErrTit As String = ""
-        Dim tmpMessDesc As String = ""
+        Dim tmpDesc As String = ""
+        Dim tmpTitle As String = ""
+        Dim tmpMessage As String = ""
 
         Try
 
             da = New DocumentManager
             ws = New ServiceInterface
 
-            res = ws.Ordini_DownloadList(errList, listIDs, listOrderNo, errDesc)
+            res = ws.Ordini_DownloadList(listCustomerNo, listIDs, listOrderNo, errDesc)
 
             ' Only a negative result counts as an error here, while the per-item calls also treat
-            ' 0 as one. Processing goes on with whatever errList holds.
+            ' 0 as one. Processing goes on with whatever listCustomerNo holds.
             If res < 0 Then
-                tmpErrTit = My.Resources.Messaggi.msgCheckFilesToDownloadError
-                tmpMessDesc = My.Resources.Messaggi.msgCheckFilesToDownloadError
-                tmpErrMess = errDesc
+                tmpTitle = My.Resources.Messaggi.msgCheckFilesToDownloadError
+                tmpMessage = My.Resources.Messaggi.msgCheckFilesToDownloadError
+                tmpDesc = errDesc
                 LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
-                ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
+                ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                 If GlobalSettings.Values.Notify.AlertOnErrors Then
                     m_Notifier = New Notifier(NotifyPopupType.Errore)
-                    m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                    m_Notifier.ShowNotifierOnThread("", tmpMessage)
                 End If
             End If
 
             ' A Nothing or empty list ends here, and Finally still disposes ws.
-            If errList Is Nothing OrElse errList.Length = 0 Then Exit Sub
+            If listCustomerNo Is Nothing OrElse listCustomerNo.Length = 0 Then Exit Sub
 
             Dim i As Integer
             Dim buffer() As Byte
             Dim fileName As String
 
-            For i = 0 To errList.Length - 1
+            For i = 0 To listCustomerNo.Length - 1
 
                 buffer = Nothing
                 fileName = ""
@@ -846,14 +846,14 @@ Public Class frmMain
                     res = ws.Ordine_Download(listOrderNo(i), buffer, fileName, errDesc)
 
                     If res <= 0 Then
-                        tmpErrTit = "Errore del server durante il download dell'ordine n° Bellavo '" & listOrderNo(i) & "' e numero cliente " & errList(i)
-                        tmpMessDesc = My.Resources.Messaggi.msgOrderDownloadError
-                        tmpErrMess = errDesc
+                        tmpTitle = "Errore del server durante il download dell'ordine n° Bellavo '" & listOrderNo(i) & "' e numero cliente " & listCustomerNo(i)
+                        tmpMessage = My.Resources.Messaggi.msgOrderDownloadError
+                        tmpDesc = errDesc
                         LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
-                        ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess, listOrderNo(i))
+                        ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc, listOrderNo(i))
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
-                            m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                            m_Notifier.ShowNotifierOnThread("", tmpMessage)
                         End If
                     Else
                         ' A positive result with no buffer saves nothing, writes no report line
@@ -863,41 +863,41 @@ Public Class frmMain
                             'salvo il file
                             da.Orders_SaveFile(buffer, fileName)
 
-                            tmpErrTit = "Ordine con n° Bellavo '" & listOrderNo(i) & "' e numero cliente " & errList(i) & " scaricato correttamente dal server"
-                            tmpMessDesc = My.Resources.Messaggi.msgOrderDownloadConfirm
-                            tmpErrMess = ""
-                            ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Informazione, tmpErrTit, tmpErrMess, listOrderNo(i))
+                            tmpTitle = "Ordine con n° Bellavo '" & listOrderNo(i) & "' e numero cliente " & listCustomerNo(i) & " scaricato correttamente dal server"
+                            tmpMessage = My.Resources.Messaggi.msgOrderDownloadConfirm
+                            tmpDesc = ""
+                            ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Informazione, tmpTitle, tmpDesc, listOrderNo(i))
                             If GlobalSettings.Values.Notify.AlertOnOrderDownloaded Then
                                 m_Notifier = New Notifier(NotifyPopupType.Informazione)
-                                m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                                m_Notifier.ShowNotifierOnThread("", tmpMessage)
                             End If
 
                             'Lo marco come scaricato
                             res = ws.Ordine_SetDownloaded(listIDs(i), errDesc)
 
                             If res <= 0 Then
-                                tmpErrTit = "Errore durante la modifica dello stato dell'ordine n° " & errList(i)
-                                tmpMessDesc = My.Resources.Messaggi.msgEditOrderStatusError
-                                tmpErrMess = errDesc
+                                tmpTitle = "Errore durante la modifica dello stato dell'ordine n° " & listCustomerNo(i)
+                                tmpMessage = My.Resources.Messaggi.msgEditOrderStatusError
+                                tmpDesc = errDesc
                                 LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
-                                ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess, listOrderNo(i))
+                                ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc, listOrderNo(i))
                                 If GlobalSettings.Values.Notify.AlertOnErrors Then
                                     m_Notifier = New Notifier(NotifyPopupType.Errore)
-                                    m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                                    m_Notifier.ShowNotifierOnThread("", tmpMessage)
                                 End If
                             End If
                         End If
                     End If
 
                 Catch ex As Exception
-                    tmpErrTit = "Errore durante il download dell'ordine n° " & errList(i)
-                    tmpMessDesc = My.Resources.Messaggi.msgOrderDownloadError
-                    tmpErrMess = ex.Message
-                    ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
+                    tmpTitle = "Errore durante il download dell'ordine n° " & listCustomerNo(i)
+                    tmpMessage = My.Resources.Messaggi.msgOrderDownloadError
+                    tmpDesc = ex.Message
+                    ReportOrdiniScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                     LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                     If GlobalSettings.Values.Notify.AlertOnErrors Then
                         m_Notifier = New Notifier(NotifyPopupType.Errore)
-                        m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                        m_Notifier.ShowNotifierOnThread("", tmpMessage)
                     End If
                 End Try
             Next
@@ -916,7 +916,7 @@ Public Class frmMain
 #Region " Scaricamento DDT "
 
     ''' <summary>
-    ''' DDT_DownloadList returns the ids in errList. Each id is used to download, is passed to
+    ''' DDT_DownloadList returns the ids in listDDT. Each id is used to download, is passed to
     ''' DDT_SaveFile and is used to mark the DDT as downloaded.
     ''' </summary>
     Private Sub downloadDDT()
@@ -924,37 +924,37 @@ Public Class frmMain
         Dim da As DocumentManager = Nothing
         Dim ws As ServiceInterface = Nothing
         Dim res As Integer
-        Dim errList() As String = Nothing
+        Dim listDDT() As String = Nothing
         Dim errDesc As String = ""
-        Dim tmpErrMess As String = ""
-        Dim tmpErrTit As String = ""
-        Dim tmpMessDesc As String = ""
+        Dim tmpDesc As String = ""
+        Dim tmpTitle As String = ""
+        Dim tmpMessage As String = ""
 
         Try
 
             da = New DocumentManager
             ws = New ServiceInterface
 
-            res = ws.DDT_DownloadList(errList, errDesc)
+            res = ws.DDT_DownloadList(listDDT, errDesc)
 
             ' As with the orders, only a negative result counts as a list error.
             If res < 0 Then
-                tmpErrTit = My.Resources.Messaggi.msgCheckFilesToDownloadError
-                tmpMessDesc = My.Resources.Messaggi.msgCheckFilesToDownloadError
-                tmpErrMess = errDesc
+                tmpTitle = My.Resources.Messaggi.msgCheckFilesToDownloadError
+                tmpMessage = My.Resources.Messaggi.msgCheckFilesToDownloadError
+                tmpDesc = errDesc
                 LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
-                ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
+                ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                 If GlobalSettings.Values.Notify.AlertOnErrors Then
                     m_Notifier = New Notifier(NotifyPopupType.Errore)
-                    m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                    m_Notifier.ShowNotifierOnThread("", tmpMessage)
                 End If
             End If
 
-            If errList Is Nothing OrElse errList.Length = 0 Then Exit Sub
+            If listDDT Is Nothing OrElse listDDT.Length = 0 Then Exit Sub
 
             Dim ddtId As String
 
-            For Each ddtId In errList
+            For Each ddtId In listDDT
                 Dim buffer() As Byte = Nothing
                 Try
                     res = ws.DDT_Download(ddtId, buffer, errDesc)
@@ -965,14 +965,14 @@ Public Class frmMain
                         ' Split(...)(1) throw. The Catch builds its title the same way, so that
                         ' exception leaves the loop, and the remaining DDTs of this cycle are
                         ' skipped.
-                        tmpErrTit = "Errore del server durante il download del DDT con n° " & System.IO.Path.GetFileNameWithoutExtension(ddtId).Split("_")(1)
-                        tmpMessDesc = My.Resources.Messaggi.msgDDTDownloadError
-                        tmpErrMess = errDesc
+                        tmpTitle = "Errore del server durante il download del DDT con n° " & System.IO.Path.GetFileNameWithoutExtension(ddtId).Split("_")(1)
+                        tmpMessage = My.Resources.Messaggi.msgDDTDownloadError
+                        tmpDesc = errDesc
                         LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
-                        ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
+                        ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                         If GlobalSettings.Values.Notify.AlertOnErrors Then
                             m_Notifier = New Notifier(NotifyPopupType.Errore)
-                            m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                            m_Notifier.ShowNotifierOnThread("", tmpMessage)
                         End If
                     Else
                         ' A positive result with no buffer saves nothing and leaves the DDT
@@ -981,42 +981,42 @@ Public Class frmMain
                             'salvo il file
                             da.DDT_SaveFile(buffer, ddtId)
 
-                            tmpErrTit = "File DDT '" & ddtId & "' scaricato correttamente dal server"
-                            tmpMessDesc = My.Resources.Messaggi.msgDDTDownloadConfirm
-                            tmpErrMess = ""
-                            ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Informazione, tmpErrTit, tmpErrMess)
+                            tmpTitle = "File DDT '" & ddtId & "' scaricato correttamente dal server"
+                            tmpMessage = My.Resources.Messaggi.msgDDTDownloadConfirm
+                            tmpDesc = ""
+                            ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Informazione, tmpTitle, tmpDesc)
 
                             If GlobalSettings.Values.Notify.AlertOnDDTDownloaded Then
                                 m_Notifier = New Notifier(NotifyPopupType.Informazione)
-                                m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                                m_Notifier.ShowNotifierOnThread("", tmpMessage)
                             End If
 
                             'Lo marco come scaricato
                             res = ws.DDT_SetDownloaded(ddtId, errDesc)
 
                             If res <= 0 Then
-                                tmpErrTit = "Errore durante la modifica dello stato del DDT n° " & System.IO.Path.GetFileNameWithoutExtension(ddtId).Split("_")(1)
-                                tmpMessDesc = My.Resources.Messaggi.msgEditDDTStatusError
-                                tmpErrMess = errDesc
+                                tmpTitle = "Errore durante la modifica dello stato del DDT n° " & System.IO.Path.GetFileNameWithoutExtension(ddtId).Split("_")(1)
+                                tmpMessage = My.Resources.Messaggi.msgEditDDTStatusError
+                                tmpDesc = errDesc
                                 LogsManager.AddMessage(LogMessageType.lmtERROR, errDesc)
-                                ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
+                                ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                                 If GlobalSettings.Values.Notify.AlertOnErrors Then
                                     m_Notifier = New Notifier(NotifyPopupType.Errore)
-                                    m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                                    m_Notifier.ShowNotifierOnThread("", tmpMessage)
                                 End If
                             End If
                         End If
                     End If
 
                 Catch ex As Exception
-                    tmpErrTit = "Errore durante il download del DDT n° " & System.IO.Path.GetFileNameWithoutExtension(ddtId).Split("_")(1)
-                    tmpMessDesc = My.Resources.Messaggi.msgDDTDownloadError
-                    tmpErrMess = ex.Message
-                    ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpErrTit, tmpErrMess)
+                    tmpTitle = "Errore durante il download del DDT n° " & System.IO.Path.GetFileNameWithoutExtension(ddtId).Split("_")(1)
+                    tmpMessage = My.Resources.Messaggi.msgDDTDownloadError
+                    tmpDesc = ex.Message
+                    ReportDDTScaricati.AddMessage(Report.TipoMessaggio.Errore, tmpTitle, tmpDesc)
                     LogsManager.AddMessage(LogMessageType.lmtERROR, ex.ToString)
                     If GlobalSettings.Values.Notify.AlertOnErrors Then
                         m_Notifier = New Notifier(NotifyPopupType.Errore)
-                        m_Notifier.ShowNotifierOnThread("", tmpMessDesc)
+                        m_Notifier.ShowNotifierOnThread("", tmpMessage)
                     End If
                 End Try
             Next
@@ -1040,7 +1040,7 @@ Public Class frmMain
         ' Corrente keeps m_CurrReport and only renders it again. ShowSapNumber and FilesFolder are
         ' written onto the report object assigned here.
         Dim rowRep As DataRow
-        Dim contaE As Integer
+        Dim rowIndex As Integer
         Dim itemLst As ListViewItem
         Dim actionTitle As String = ""
 
@@ -1048,7 +1048,7 @@ Public Class frmMain
         Me.Cursor = Cursors.WaitCursor
 
         Try
-            Dim sapIndex As Integer
+            Dim imageIndex As Integer
 
             'Carico il report corretto
             Select Case tipoReport
@@ -1129,28 +1129,28 @@ Public Class frmMain
                 End If
 
                 'Inserisco ogni messaggio nella listView
-                For contaE = m_CurrReport.Table.Rows.Count - 1 To 0 Step -1
-                    rowRep = m_CurrReport.Table.Rows(contaE)
+                For rowIndex = m_CurrReport.Table.Rows.Count - 1 To 0 Step -1
+                    rowRep = m_CurrReport.Table.Rows(rowIndex)
                     'Inserisco i dati.
                     'Identifico l'icona e il tipo di errore da visualizzare
                     Select Case rowRep("Tipo").ToString
                         ' Image indexes 2, 3 and 4 are error16, info16 and warning16 in imlMain,
                         ' and -1 shows no image.
                         Case Report.TipoMessaggio.Errore
-                            sapIndex = 2
+                            imageIndex = 2
                             actionTitle = "Errore"
                         Case Report.TipoMessaggio.Informazione
-                            sapIndex = 3
+                            imageIndex = 3
                             actionTitle = "Informazione"
                         Case Report.TipoMessaggio.Warning
-                            sapIndex = 4
+                            imageIndex = 4
                             actionTitle = "Warning"
                         Case Else
                             'Tipo non riconosciuto
-                            sapIndex = -1
+                            imageIndex = -1
                     End Select
 
-                    itemLst = Me.lswMessages.Items.Add(actionTitle, sapIndex)
+                    itemLst = Me.lswMessages.Items.Add(actionTitle, imageIndex)
 
                     Dim actDate As Date = CType(rowRep("Data"), Date)
 
@@ -1167,7 +1167,7 @@ Public Class frmMain
                     End If
 
                     itemLst.SubItems.Add(rowRep("Titolo"))
-                    itemLst.Tag = contaE.ToString
+                    itemLst.Tag = rowIndex.ToString
                 Next
 
                 'Aggiorno numero di messaggi.
