@@ -82,7 +82,7 @@ Public Class DocumentManager
         'Rinomina il file aggiungendo il timestamp del momento della generazione
         'Verifica anche che il nome di un file ordine non contenga già un timestamp
         result = Directory.GetFiles(CartelleOrdini.Out)
-        Dim fileNameTs As Object
+        Dim fileNameTs As String
         ' The folder is read again because the prefix step changed the names.
         For Each itemPath As String In result
             fileName = System.IO.Path.GetFileName(itemPath)
@@ -92,7 +92,7 @@ Public Class DocumentManager
                 ' "HH" is the 24-hour clock and there are no seconds, so at 14:05
                 ' "ABC_ord1.csv" becomes "ABC_ord1_ts_<yyyyMMdd>_14_05.csv".
                 fileNameTs = System.IO.Path.GetFileNameWithoutExtension(fileName) & "_ts_" & Now.ToString("yyyyMMdd_HH_mm") & System.IO.Path.GetExtension(fileName)
-                File.Move(itemPath, CStr(System.IO.Path.GetDirectoryName(itemPath) & "\" & fileNameTs))
+                File.Move(itemPath, System.IO.Path.GetDirectoryName(itemPath) & "\" & fileNameTs)
             End If
         Next
 

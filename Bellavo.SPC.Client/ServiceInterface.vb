@@ -94,8 +94,7 @@ Public Class ServiceInterface
         ByVal certificate As System.Security.Cryptography.X509Certificates.X509Certificate, _
         ByVal chain As System.Security.Cryptography.X509Certificates.X509Chain, _
         ByVal sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
-        Dim result As Boolean = (sslPolicyErrors = System.Net.Security.SslPolicyErrors.None)
-        Return result
+        Return (sslPolicyErrors = System.Net.Security.SslPolicyErrors.None)
     End Function
 
     Public Function Athenticate(ByVal codiceCliente As String, ByVal password As String, ByRef errorMessage As String) As Integer
@@ -113,7 +112,7 @@ Public Class ServiceInterface
         content = My.Computer.FileSystem.ReadAllBytes(filePath)
         ' Files of 500 bytes or more are zipped and sent with hasZip True. A 499-byte file goes up
         ' as raw bytes with hasZip False.
-        If content.Length >= 500 Then
+        If content.Length >= Common.MINIMUM_DOCUMENT_COMPRESSION_LENGTH Then
             content = ZIPManager.Compress(IO.Path.GetFileName(filePath), content)
             hasZip = True
         End If

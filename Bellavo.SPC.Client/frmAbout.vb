@@ -13,7 +13,7 @@ Public NotInheritable Class frmAbout
         lblAppName.Text = strAppName
 
         ' ASSEMBLY VERSION
-        lblVersion.Text = String.Format("{0}", My.Application.Info.Version.ToString)
+        lblVersion.Text = My.Application.Info.Version.ToString
 
     End Sub
 

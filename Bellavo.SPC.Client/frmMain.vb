@@ -145,7 +145,6 @@ Public Class frmMain
         ' Nothing happens when the report has no folder, and loadReport hides the button in that
         ' case.
         If Not m_CurrReport.FilesFolder = "" Then
-            Dim myProc As New System.Diagnostics.Process
             ' Mono's shell execute hands no folder to the desktop on Linux, so there the folder goes
             ' to xdg-open itself, with its separators made native.
             If Environment.OSVersion.Platform = PlatformID.Unix Then
@@ -333,7 +332,7 @@ Public Class frmMain
         If GlobalSettings.Values.Generali.IntervalloVerifica > 0 Then
             secCheckData = GlobalSettings.Values.Generali.IntervalloVerifica
         Else
-            secCheckData = 30
+            secCheckData = DEFAULT_INTERVALLO_VERIFICA
         End If
         ' The interval is in milliseconds. A setting of 0 or less falls back to 30 s = 30000 ms,
         ' and a setting of 120 gives 120000 ms. The first cycle runs only after one full interval,

@@ -20,7 +20,7 @@ Public Class frmNotificationItem
     Private Sub btnPrevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrevious.Click
         Dim main As frmMain = CType(Me.Owner, frmMain)
         ' Needs the dialog shown with the main form as owner and a message selected there.
-        Dim ind As Object = main.lswMessages.SelectedIndices(0)
+        Dim ind As Integer = main.lswMessages.SelectedIndices(0)
         If ind > 0 Then
             ' Clearing first leaves only the row being stepped to selected.
             main.lswMessages.SelectedIndices.Clear()
@@ -32,7 +32,7 @@ Public Class frmNotificationItem
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         Dim main As frmMain = CType(Me.Owner, frmMain)
-        Dim ind As Object = main.lswMessages.SelectedIndices(0)
+        Dim ind As Integer = main.lswMessages.SelectedIndices(0)
         If ind < main.lswMessages.Items.Count - 1 Then
             main.lswMessages.SelectedIndices.Clear()
             main.lswMessages.SelectedIndices.Add(ind + 1)
@@ -45,19 +45,19 @@ Public Class frmNotificationItem
         If Not Me.CurrItem Is Nothing Then
             ' Codes other than 1, 2 or 3 leave the label as it was, "-" on first show.
             Select Case CInt(Me.CurrItem("Tipo"))
-                Case 1
+                Case Report.TipoMessaggio.Informazione
                     Me.lblTipo.Text = "Informazione"
-                Case 2
+                Case Report.TipoMessaggio.Warning
                     Me.lblTipo.Text = "Warning"
-                Case 3
+                Case Report.TipoMessaggio.Errore
                     Me.lblTipo.Text = "Errore"
             End Select
-            Me.lblData.Text = (CDate(Me.CurrItem("Data"))).ToString("dd/MM/yyyy")
-            Me.lblOra.Text = (CDate(Me.CurrItem("Data"))).ToString("HH:mm")
+            Me.lblData.Text = CDate(Me.CurrItem("Data")).ToString("dd/MM/yyyy")
+            Me.lblOra.Text = CDate(Me.CurrItem("Data")).ToString("HH:mm")
             Me.txtDescrizione.Text = Me.CurrItem("Titolo")
             If Me.CurrItem("Descrizione") IsNot DBNull.Value AndAlso Me.CurrItem("Descrizione") <> "" Then
                 ' Stored details use "|" as a line separator, e.g. "a|b" shows as two lines.
-                Me.txtDettagli.Text = CStr((Me.CurrItem("Descrizione"))).Replace("|", Environment.NewLine)
+                Me.txtDettagli.Text = CStr(Me.CurrItem("Descrizione")).Replace("|", Environment.NewLine)
             Else
                 ' A message without details clears those of the message shown before it.
                 Me.txtDettagli.Text = ""

@@ -38,7 +38,7 @@ Public Class frmSettings
     Private Sub frmSettings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Without settings.config, GlobalSettings is not read and only the defaults below are
         ' filled in.
-        If System.IO.File.Exists(Application.StartupPath + "\settings.config") Then
+        If System.IO.File.Exists(Application.StartupPath & "\" & Common.SETTINGS_FILE_NAME) Then
             If Not GlobalSettings.Values.Generali.CodiceAzienda Is Nothing Then _
              txtCodiceAzienda.Text = GlobalSettings.Values.Generali.CodiceAzienda
             If Not GlobalSettings.Values.Generali.Password Is Nothing Then
@@ -50,7 +50,7 @@ Public Class frmSettings
             chkCreateFolders.Checked = GlobalSettings.Values.Generali.CreateFolders
             ' A stored interval of 0 or less shows 30. A missing file shows 120 instead.
             If GlobalSettings.Values.Generali.IntervalloVerifica > 0 Then _
-             txtIntervalloVerifica.Text = GlobalSettings.Values.Generali.IntervalloVerifica.ToString Else txtIntervalloVerifica.Text = 30.ToString
+             txtIntervalloVerifica.Text = GlobalSettings.Values.Generali.IntervalloVerifica.ToString Else txtIntervalloVerifica.Text = Common.DEFAULT_INTERVALLO_VERIFICA.ToString
             chkCheckDataOnStartup.Checked = GlobalSettings.Values.Generali.CheckDataOnStartup
             chkHideOnTraybar.Checked = GlobalSettings.Values.Generali.HideOnTraybar
             txtAutoUpdateURL.Text = GlobalSettings.Values.AutoUpdate.RemotePath
@@ -292,7 +292,7 @@ Public Class frmSettings
             GlobalSettings.Values.AttivazioneServizi.SendOrdersService = chkAttivaInvioOrdini.Checked
 
             ' This writes the same file that frmSettings_Load checks for.
-            GlobalSettings.SaveXML(Application.StartupPath & "\settings.config")
+            GlobalSettings.SaveXML(Application.StartupPath & "\" & Common.SETTINGS_FILE_NAME)
             ' Shown after every save that reaches this line.
             MessageBox.Show(My.Resources.Messaggi.msgRestartApplication, "SPC-Client", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch Ex As Exception
